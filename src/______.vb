@@ -273,7 +273,7 @@ Partial Public Class cls数据库管理器
                         调试输出("取样的取样性质数据读入出错" & ex.ToString)
                     End Try
                     Try
-                        tmp取样数据.qylx = row("qylx")
+                        tmp取样数据.取样类型 = row("qylx")
                     Catch ex As Exception
                         调试输出("取样的取样类型数据读入出错" & ex.ToString)
                     End Try
@@ -356,8 +356,8 @@ Partial Public Class cls数据库管理器
                         If PubList本工程地层数据集合.ToList.Exists(Function(a As 地层数据结构) 判定土层与取样数据一致性的函数(a, tmp取样数据)) Then
 
                             Dim tmp地层数据 = PubList本工程地层数据集合.ToList.Find(Function(a As 地层数据结构) 判定土层与取样数据一致性的函数(a, tmp取样数据))
-                            tmp取样数据.土层编号 = tmp地层数据.土层编号
-                            tmp取样数据.tymc = tmp地层数据.土名
+                            tmp取样数据.土层编号 = tmp地层数据.TCBH
+                            tmp取样数据.tymc = tmp地层数据.tcmc
                         Else
 
                             Dim lbl状态提示 As String

@@ -44,10 +44,10 @@ Partial Public Class cls数据库管理器
             ' top (qysd) and its bottom (qysd plus length), bounds inclusive. For example, with a
             ' layer from 2.00 to 5.00, a sample at 4.90 with length 0.2 ends at 5.10 and gets no
             ' layer.
-            If Me.PubList本工程地层数据集合.ToList.Exists(Function(ss) ss.zkbh = tmp原岩取样数据.zkbh AndAlso ss.kssd <= tmp原岩取样数据.qysd AndAlso ss.jssd >= tmp原岩取样数据.qysd AndAlso ss.kssd <= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度 AndAlso ss.jssd >= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度) Then
+            If Me.PubList本工程地层数据集合.ToList.Exists(Function(ss) ss.zkbh = tmp原岩取样数据.zkbh AndAlso ss.层顶深度 <= tmp原岩取样数据.qysd AndAlso ss.层底深度 >= tmp原岩取样数据.qysd AndAlso ss.层顶深度 <= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度 AndAlso ss.层底深度 >= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度) Then
                 ' Find scans the same snapshot a second time. Enumeration order of a ConcurrentBag
                 ' is not fixed, so if two layers overlap, which one is taken is not fixed either.
-                Dim tmp地层数据结构 As 基本数据.地层数据结构 = Me.PubList本工程地层数据集合.ToList.Find(Function(ss) ss.zkbh = tmp原岩取样数据.zkbh AndAlso ss.kssd <= tmp原岩取样数据.qysd AndAlso ss.jssd >= tmp原岩取样数据.qysd AndAlso ss.kssd <= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度 AndAlso ss.jssd >= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度)
+                Dim tmp地层数据结构 As 基本数据.地层数据结构 = Me.PubList本工程地层数据集合.ToList.Find(Function(ss) ss.zkbh = tmp原岩取样数据.zkbh AndAlso ss.层顶深度 <= tmp原岩取样数据.qysd AndAlso ss.层底深度 >= tmp原岩取样数据.qysd AndAlso ss.层顶深度 <= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度 AndAlso ss.层底深度 >= tmp原岩取样数据.qysd + tmp原岩取样数据.QYCD取样长度)
                 tmp原岩取样数据.tymc = tmp地层数据结构.tcmc
                 tmp原岩取样数据.土层编号 = tmp地层数据结构.TCBH
                 tmp原岩取样数据.地质时代 = tmp地层数据结构.地质时代

@@ -65,7 +65,7 @@ Partial Public Class cls数据库管理器
     ''' <summary>
     ''' 配置文件的管理器，用于统计各类原始数据
     ''' </summary>
-    Dim Pub配置文件管理器 As cls配置文件管理器
+    Dim Pub配置文件管理器 As New cls配置文件管理器
 
 #End Region
 

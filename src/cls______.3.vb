@@ -15,7 +15,7 @@ Partial Public Class cls数据库管理器
                          Select tcmc
         Dim M As New List(Of String)
         For Each item In Group_cond
-            M.Add(item.tcmc)
+            M.Add(item)
         Next
 
         If M.Count = 1 Then
@@ -43,7 +43,7 @@ Partial Public Class cls数据库管理器
                          Select tclm
         Dim M As New List(Of String)
         For Each item In Group_cond
-            M.Add(item.tclm)
+            M.Add(item)
         Next
         If M.Count = 1 Then
             If L(0).tclm = "" Then
@@ -61,7 +61,7 @@ Partial Public Class cls数据库管理器
                          Select fhcd = 风化程度
         Dim M As New List(Of 基本数据.CHNFHCD)
         For Each item In Group_cond
-            M.Add(item.fhcd)
+            M.Add(item)
         Next
 
         ' A value shared by all records, 未定义 included, returns without a warning. Only
@@ -79,7 +79,7 @@ Partial Public Class cls数据库管理器
                          Select tcmsd
         Dim M As New List(Of 基本数据.MISIDU)
         For Each item In Group_cond
-            M.Add(item.tcmsd)
+            M.Add(item)
         Next
 
         If M.Count = 1 Then
@@ -95,7 +95,7 @@ Partial Public Class cls数据库管理器
                          Select tcsid
         Dim M As New List(Of 基本数据.SIDU)
         For Each item In Group_cond
-            M.Add(item.tcsid)
+            M.Add(item)
         Next
 
         If M.Count = 1 Then
@@ -111,7 +111,7 @@ Partial Public Class cls数据库管理器
                          Select tcksx
         Dim M As New List(Of 基本数据.KESUXING)
         For Each item In Group_cond
-            M.Add(item.tcksx)
+            M.Add(item)
         Next
 
         If M.Count = 1 Then

@@ -12,23 +12,23 @@ Partial Public Class cls数据库管理器
         Dim a = From i In PubList本工程动探原始数据集合 Where i.dtjs > 0.0 Group By Key = i.zkbh Into b = Group
                 Select b(0).zkbh
         For Each i In a
-            list本工程所有原位测试孔总数.Add(i.zkbh)
+            list本工程所有原位测试孔总数.Add(i)
         Next
         Dim b1 = From i In PubList本工程标贯原始数据集合 Group By Key = i.zkbh Into b = Group
                  Select b(0).zkbh
         For Each i In b1
-            list本工程所有原位测试孔总数.Add(i.zkbh)
+            list本工程所有原位测试孔总数.Add(i)
         Next
         Dim c = From i In PubList本工程静探原始数据集合 Group By Key = i.zkbh Into b = Group
                 Select b(0).zkbh
         For Each i In c
-            list本工程所有原位测试孔总数.Add(i.zkbh)
+            list本工程所有原位测试孔总数.Add(i)
         Next
 
         Dim d = From i In PubList本工程体波波速原始数据集合 Group By Key = i.zkbh Into b = Group
                 Select b(0).zkbh
         For Each i In d
-            list本工程所有原位测试孔总数.Add(i.zkbh)
+            list本工程所有原位测试孔总数.Add(i)
         Next
         ' Grouping the merged list drops repeats, so a hole with several test types is counted
         ' once.
@@ -47,14 +47,14 @@ Partial Public Class cls数据库管理器
         For Each Row As 钻孔编号高程数据结构 In PubList本工程钻孔表集合
             动探总长 = 0
             静探总长 = 0
-            If PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.孔号).Count > 0 Then
-                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.孔号 And i.dtjs = 1).Count * 0.3
+            If PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count > 0 Then
+                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh And i.dtjs = 1).Count * 0.3
             End If
-            If PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.孔号).Count > 0 Then
-                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.孔号 And i.dtjs = 2).Count * 0.1
+            If PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count > 0 Then
+                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh And i.dtjs = 2).Count * 0.1
             End If
-            If PubList本工程静探原始数据集合.FindAll(Function(i) i.zkbh = Row.孔号).Count > 0 Then
-                静探总长 = 静探总长 + PubList本工程静探原始数据集合.FindAll(Function(i) i.zkbh = Row.孔号).Count * 0.1
+            If PubList本工程静探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count > 0 Then
+                静探总长 = 静探总长 + PubList本工程静探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count * 0.1
             End If
             ' Depth 5 with 10 dtjs 1, 5 dtjs 2 and 8 cone rows: 5-3.0-0.5-0.8=0.7, counted; zero
             ' or less is not.

@@ -46,12 +46,11 @@ Partial Public Class cls数据库管理器
                     lst本岩土名对应于本钻孔的标贯数据.Clear()
                     For Each pub某岩土名在某钻孔的地层 In lst对应某岩土名的地层
                         lst本岩土名对应于本钻孔的标贯数据.AddRange(PubList本工程标贯原始数据集合.FindAll(Function(ss As 原位测试数据.标贯数据结构)
-                                                                                                ' A record counts for this layer only when its bgqds
-                                                                                                ' to bgzds interval contains the layer's BGJS value,
-                                                                                                ' inclusive at both ends. A record whose interval
-                                                                                                ' contains the BGJS of two layers is counted for
-                                                                                                ' both.
-                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.bgqds <= pub某岩土名在某钻孔的地层.BGJS AndAlso ss.bgzds >= pub某岩土名在某钻孔的地层.BGJS
+                                                                                                ' A record counts for this layer when its 标贯顶深度 to
+                                                                                                ' dsd interval overlaps the layer's top to bottom,
+                                                                                                ' inclusive at both ends. A record across a layer
+                                                                                                ' boundary is counted for both layers.
+                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.标贯顶深度 <= pub某岩土名在某钻孔的地层.层底深度 AndAlso ss.dsd >= pub某岩土名在某钻孔的地层.层顶深度
                                                                                             End Function))
                     Next
                     If lst本岩土名对应于本钻孔的标贯数据.Count > 0 Then
@@ -221,11 +220,11 @@ Partial Public Class cls数据库管理器
                     lst本岩土名对应于本钻孔的动探数据.Clear()
                     For Each pub某岩土名在某钻孔的地层 In lst对应某岩土名的地层
                         lst本岩土名对应于本钻孔的动探数据.AddRange(PubList本工程动探原始数据集合.FindAll(Function(ss As 原位测试数据.动探数据结构)
-                                                                                                ' The record covers dtsd minus the per-reading depth
-                                                                                                ' up to dtsd. With the light type (0.3), dtsd 2.4
-                                                                                                ' covers 2.1 to 2.4, and it counts for the layer
-                                                                                                ' whose BGJS falls in that range, ends included.
-                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.dtlx = 动探类型 AndAlso ss.dtsd - d每次贯入深度 <= pub某岩土名在某钻孔的地层.BGJS AndAlso ss.dtsd >= pub某岩土名在某钻孔的地层.BGJS
+                                                                                                ' The record covers dsd minus the per-reading depth
+                                                                                                ' up to dsd. With the light type (0.3), dsd 2.4
+                                                                                                ' covers 2.1 to 2.4, and it counts for each layer
+                                                                                                ' whose top to bottom overlaps that range, ends included.
+                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.动探类型 = 动探类型 AndAlso ss.dsd - d每次贯入深度 <= pub某岩土名在某钻孔的地层.层底深度 AndAlso ss.dsd >= pub某岩土名在某钻孔的地层.层顶深度
                                                                                             End Function))
                     Next
                     If lst本岩土名对应于本钻孔的动探数据.Count > 0 Then

@@ -12,9 +12,9 @@ Partial Public Class cls数据库管理器
             For 层序号 As Integer = 0 To .Publist本工程以地层编号进行分组的地层数据集合.Count - 1
                 ' Statistics are matched to a layer when 数据类型 equals the layer's 地层编号. Layers with
                 ' no match keep their text unchanged.
-                If .PubLst标贯统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).地层编号) Then
+                If .PubLst标贯统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).TCBH) Then
 
-                    With .PubLst标贯统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).地层编号)
+                    With .PubLst标贯统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).TCBH)
                         Dim strMi As String
                         ' A single value is printed when min equals max, otherwise a range. For
                         ' example, min 5 and max 12 give "5-12", while min = max = 8 gives "8".
@@ -32,9 +32,9 @@ Partial Public Class cls数据库管理器
                     End With
                 End If
 
-                If .PubLst标贯修正击数统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).地层编号) Then
+                If .PubLst标贯修正击数统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).TCBH) Then
 
-                    With .PubLst标贯修正击数统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).地层编号)
+                    With .PubLst标贯修正击数统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).TCBH)
                         Dim strMi As String
                         If .统计参数.最小值 = .统计参数.最大值 Then
                             strMi = CStr(.统计参数.最小值)
@@ -49,9 +49,9 @@ Partial Public Class cls数据库管理器
                     End With
                 End If
 
-                If .PubLstN635动探原始击数统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).地层编号) Then
+                If .PubLstN635动探原始击数统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).TCBH) Then
 
-                    With .PubLstN635动探原始击数统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).地层编号)
+                    With .PubLstN635动探原始击数统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).TCBH)
                         Dim strMi As String
                         If .统计参数.最小值 = .统计参数.最大值 Then
                             strMi = CStr(.统计参数.最小值)
@@ -75,9 +75,9 @@ Partial Public Class cls数据库管理器
 
                 ' Lists without 原始 in their name are written as the corrected-count sentence. It
                 ' is appended directly after the matching raw-count block above.
-                If .PubLstN635动探统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).地层编号) Then
+                If .PubLstN635动探统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).TCBH) Then
 
-                    With .PubLstN635动探统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).地层编号)
+                    With .PubLstN635动探统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).TCBH)
                         Dim strMi As String
                         If .统计参数.最小值 = .统计参数.最大值 Then
                             strMi = CStr(.统计参数.最小值)
@@ -91,9 +91,9 @@ Partial Public Class cls数据库管理器
                 End If
 
 
-                If .PubLstN120动探原始击数统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).地层编号) Then
+                If .PubLstN120动探原始击数统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).TCBH) Then
 
-                    With .PubLstN120动探原始击数统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).地层编号)
+                    With .PubLstN120动探原始击数统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).TCBH)
                         Dim strMi As String
                         If .统计参数.最小值 = .统计参数.最大值 Then
                             strMi = CStr(.统计参数.最小值)
@@ -112,9 +112,9 @@ Partial Public Class cls数据库管理器
 
                 End If
 
-                If .PubLstN120动探统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).地层编号) Then
+                If .PubLstN120动探统计结果.Exists(Function(p) p.数据类型 = 地层数组(层序号).TCBH) Then
 
-                    With .PubLstN120动探统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).地层编号)
+                    With .PubLstN120动探统计结果.Find(Function(p) p.数据类型 = 地层数组(层序号).TCBH)
                         Dim strMi As String
                         If .统计参数.最小值 = .统计参数.最大值 Then
                             strMi = CStr(.统计参数.最小值)

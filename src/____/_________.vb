@@ -40,6 +40,22 @@ Namespace 室内试验
         Public 横波波速 As Double
         Public 纵波波速 As Double
         Public 粒径组成 As 粒径组成
+        ''' <summary>
+        ''' 理正取样表中的取样性质、上下孔段深度、保护深度、采取时间等字段
+        ''' </summary>
+        Public qyxz As String
+        Public qysgd As Double
+        Public qyxgd As Double
+        Public bhsd As Double
+        Public cqsj As String
+        Public qygd As Double
+        Public bzd As String
+        Public bzdx As String
+        Public cybc As String
+        Public bzdj As String
+        Public cydw As String
+        Public ptype As String
+        Public qyzk As String
 
         Public ReadOnly Property 压缩模量0_0dot05 As Double
             Get

@@ -312,7 +312,10 @@ Partial Public Class cls数据库管理器
 
     Public Sub 重新打开理正数据库()
         Try
+            ' 与构造时一样，读入期间不触发钻孔表发生了变化
+            Pub手动编辑状态 = False
             连接数据库_读入数据表集_生成原始数据集合()
+            Pub手动编辑状态 = True
             lbl警告信息 = ""
             lbl取样深度警告信息 = ""
         Catch ex As Exception
@@ -366,6 +369,8 @@ Partial Public Class cls数据库管理器
         DataSet转换数据到钻孔集合()
         frm进度面板.显示进度i("", 2)
         DataSet转换数据到地层数据集合并计算土层厚度层底标高等()
+        ' 地层要用钻孔标高，钻孔的勘探深度要用地层厚度，故地层读入后再读一次钻孔
+        DataSet转换数据到钻孔集合()
         frm进度面板.显示进度i("", 3)
         DataSet转换数据到水位集合()
         frm进度面板.显示进度i("", 4)

@@ -53,7 +53,7 @@ Partial Public Class cls数据库管理器
             End Try
 
             Try
-                tmp钻孔编号高程数据.钻孔深度类型 = CType(数据处理函数.Str2Enum(dt工程钻孔信息.Rows(i)("zksdlx"), "钻孔深度类型"), 钻孔深度类型)
+                tmp钻孔编号高程数据.钻孔深度类型 = CType(数据处理函数.Str2Enum(dt工程钻孔信息.Rows(i)("zksdlx"), "基本数据.钻孔深度类型"), 钻孔深度类型)
             Catch ex As Exception
             End Try
             Try

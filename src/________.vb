@@ -47,6 +47,24 @@ Partial Public Class cls数据库管理器
 
     Dim Publist本工程以地层编号进行分组的地层数据集合 As New List(Of 基本数据.地层数据结构)
     Dim PubCLS勘察工作量类实例 As New cls勘察工作量类
+
+    ''' <summary>
+    ''' 分析数据集合2和5的结果
+    ''' </summary>
+    Public ReadOnly Property 本工程以地层编号进行分组的地层数据集合 As List(Of 基本数据.地层数据结构)
+        Get
+            Return Publist本工程以地层编号进行分组的地层数据集合
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' 分析数据集合3的结果
+    ''' </summary>
+    Public ReadOnly Property 勘察工作量 As cls勘察工作量类
+        Get
+            Return PubCLS勘察工作量类实例
+        End Get
+    End Property
 #End Region
 
 #Region "类构造相关变量"
@@ -176,6 +194,7 @@ Partial Public Class cls数据库管理器
         Pub使用钻孔表中的钻探深度字段 = 使用钻孔表中的钻探深度字段
         Pub钻探进尺包含动探进尺和静探进尺 = 钻探进尺包含动探进尺和静探进尺
         读取DGV地层一览表保存文件()
+        RaiseEvent 刚刚进行了数据分析()
     End Sub
     ''' <summary>
     ''' 从PubList华宁各钻孔土层描述通过筛选生成PubList本工程以地层编号进行分组的地层数据集合
@@ -183,11 +202,13 @@ Partial Public Class cls数据库管理器
     ''' <remarks></remarks>
     Public Sub 分析数据集合2获取本工程以地层编号进行分组的地层数据集合()
         获取本工程以地层编号进行分组的地层数据集合()
+        RaiseEvent 刚刚进行了数据分析()
     End Sub
 
 
     Public Sub 分析数据集合3计算勘察工作量类()
         计算勘察工作量类()
+        RaiseEvent 刚刚进行了数据分析()
     End Sub
 
     Public Sub 分析数据集合4统计原位测试成果()
@@ -201,13 +222,16 @@ Partial Public Class cls数据库管理器
         Catch ex As Exception
             MsgBox("统计原始数据出错")
         End Try
+        RaiseEvent 刚刚进行了数据分析()
     End Sub
     Public Sub 分析数据集合5生成各层土的原位测试指标特征叙述()
         生成各层土的原位测试指标特征叙述()
+        RaiseEvent 刚刚进行了数据分析()
     End Sub
 
     Public Sub 分析数据集合6生成各层土的土工实验指标特征叙述()
         生成各层土的土工实验指标特征叙述()
+        RaiseEvent 刚刚进行了数据分析()
     End Sub
 
 

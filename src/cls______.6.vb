@@ -48,15 +48,15 @@ Partial Public Class cls数据库管理器
             动探总长 = 0
             静探总长 = 0
             If PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count > 0 Then
-                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh And i.dtjs = 1).Count * 0.3
+                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh And i.动探类型 = 动探类型.轻型动力触探).Count * 0.3
             End If
             If PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count > 0 Then
-                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh And i.dtjs = 2).Count * 0.1
+                动探总长 = 动探总长 + PubList本工程动探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh And i.动探类型 = 动探类型.重型动力触探).Count * 0.1
             End If
             If PubList本工程静探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count > 0 Then
                 静探总长 = 静探总长 + PubList本工程静探原始数据集合.FindAll(Function(i) i.zkbh = Row.zkbh).Count * 0.1
             End If
-            ' Depth 5 with 10 dtjs 1, 5 dtjs 2 and 8 cone rows: 5-3.0-0.5-0.8=0.7, counted; zero
+            ' Depth 5 with 10 light records, 5 heavy records and 8 cone rows: 5-3.0-0.5-0.8=0.7, counted; zero
             ' or less is not.
             If Row.勘探深度 - 动探总长 - 静探总长 > 0 Then
                 sum = sum + 1

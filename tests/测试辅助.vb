@@ -76,4 +76,26 @@ Public Module 测试数据
          INSERT INTO z_g_tuceng (zkbh, tczcbh, tcycbh, tccycbh, tcmc, tccdsd) VALUES
            ('ZK1', 1, 0, 0, '素填土', 2), ('ZK1', 2, 0, 0, '粉质黏土', 6), ('ZK1', 3, 0, 0, '泥岩', 10),
            ('ZK2', 1, 0, 0, '素填土', 1.5), ('ZK2', 2, 0, 0, '粉质黏土', 5);"
+
+    ''' <summary>
+    ''' 两个钻孔、其地层及各表中的数据（理正9x还需加入version表）
+    ''' </summary>
+    Public ReadOnly 各表数据 As String = 两个钻孔 &
+        "UPDATE z_zuankong SET zksdlx = CASE zkbh WHEN 'ZK1' THEN '一般孔' ELSE '控制孔' END;
+         INSERT INTO z_g_shuiwei (zkbh, swsd) VALUES ('ZK1', 3.2);
+         INSERT INTO z_y_biaoguan (zkbh, bgdsd, bggc, bgjs, bgxzjs) VALUES ('ZK1', 4.3, 6, 20, 18);
+         INSERT INTO z_y_dongtan (zkbh, dtdsd, dtgc, dtjs, dtxzjs, dtlx) VALUES ('ZK2', 0.2, 4, 12, 11, 2), ('ZK2', 0.1, 4, 10, 9, 2);
+         INSERT INTO z_y_jingtan (zkbh, jtdsd, jtlx) VALUES ('ZK2', 0.1, 2);
+         INSERT INTO z_y_bosu (zkbh, bssd, bshbs) VALUES ('ZK1', 1, 150);
+         INSERT INTO z_g_yxrqd (zkbh, yrsd, yrcql, yrrqd) VALUES ('ZK1', 8, 90, 60);
+         INSERT INTO z_c_quyang (zkbh, qybh, qylx, qysd) VALUES ('ZK1', 1, 0, 3), ('ZK1', 2, 2, 8), ('ZK2', 3, 0, 20);
+         INSERT INTO t_yanshi (zkbh, qybh, qysdtop, qycd) VALUES ('ZK1', 4, 8, 0.2);
+         INSERT INTO p_pouxian (pxbh, pxkh) VALUES ('1-1', 'ZK1,ZK2');"
+
+    ''' <summary>
+    ''' 读取管理器的私有成员（调用者看不到的集合）
+    ''' </summary>
+    Public Function 私有成员(管理器 As cls数据库管理器, 名称 As String) As Object
+        Return GetType(cls数据库管理器).GetField(名称, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(管理器)
+    End Function
 End Module

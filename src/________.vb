@@ -149,6 +149,7 @@ Partial Public Class cls数据库管理器
         PubSaveFolder华宁工程文件夹 = 华宁工程文件夹
         _打开进度面板 = 打开进度面板
         Pub华宁土层代号名称对照文件 = 华宁土层编号和名称对照文件
+        _Pub勘察数据格式 = TorneRex.勘察数据格式.华宁
         读入华宁到原始数据集合(False)
         ' As in the other constructor, the flag turns True only once the export folder has been
         ' read.

@@ -171,6 +171,7 @@ Partial Public Class cls数据库管理器
                 End Try
                 pubstruBGParas.zkbh = strzkbh
                 pubstruBGParas.dsd = dblbgdsd
+                pubstruBGParas.标贯顶深度 = dblbgdsd - 0.3
                 pubstruBGParas.bggc = dblbggc
                 pubstruBGParas.bgjs = dblbgjs
                 PubList本工程标贯原始数据集合.Add(pubstruBGParas)
@@ -253,7 +254,7 @@ Partial Public Class cls数据库管理器
 
                         sb提出字符串的字符和数字部分(str各字符(i), num临时, str临时)
                         zcbh = num临时
-                        num = Str2Enum(str临时.ToUpper, "tornerex.enum字母和数字对应枚举")
+                        num = Str2Enum(str临时.ToUpper, "TorneRex.enum字母和数字对应枚举")
                     End If
 
                 End If
@@ -270,7 +271,7 @@ Partial Public Class cls数据库管理器
 
                             sb提出字符串的字符和数字部分(str各字符(i), num临时, str临时)
                             ycbh = num临时
-                            num = Str2Enum(str临时.ToUpper, "tornerex.enum字母和数字对应枚举")
+                            num = Str2Enum(str临时.ToUpper, "TorneRex.enum字母和数字对应枚举")
                         End If
 
                     End If

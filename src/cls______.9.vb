@@ -466,7 +466,7 @@ Partial Public Class cls数据库管理器
                     Dim dtjslari As Double
                     Dim dtlx As JalraNor.原位测试数据.动探类型
                     Try
-                        If Trim(lstData(0)) > 0 Then
+                        If Trim(lstData(0)) >= 0 Then
                             ' Depth comes from the row index, not the file: row 0 is 0.1 and row 9
                             ' is 1.0.
                             dsd = (i + 1) * 0.1

@@ -98,4 +98,27 @@ Public Module 测试数据
     Public Function 私有成员(管理器 As cls数据库管理器, 名称 As String) As Object
         Return GetType(cls数据库管理器).GetField(名称, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(管理器)
     End Function
+
+    ''' <summary>
+    ''' 在新文件夹中写入华宁文件（后缀dat；对照表和ZN文件为GBK），文件内容为名称之后的各行
+    ''' </summary>
+    Public Function 建立华宁文件夹(ParamArray 文件 As String()()) As String
+        Dim str文件夹 = 新文件夹()
+        For Each 一个文件 In 文件
+            Dim 编码 = If(一个文件(0).StartsWith("ZN"), Text.Encoding.GetEncoding("GBK"), Text.Encoding.UTF8)
+            File.WriteAllLines(Path.Combine(str文件夹, 一个文件(0)), 一个文件.Skip(1), 编码)
+        Next
+        Return str文件夹
+    End Function
+
+    ''' <summary>
+    ''' 华宁土层编号和名称对照文件（GBK）
+    ''' </summary>
+    Public Function 华宁对照文件() As String
+        Dim str文件 = Path.Combine(新文件夹(), "土层对照.txt")
+        File.WriteAllLines(str文件, {"1,素填土", "2,粉质黏土", "3a,泥岩"}, Text.Encoding.GetEncoding("GBK"))
+        Return str文件
+    End Function
+
+    Public ReadOnly 华宁钻孔 As String() = {"ZK.dat", "ZK1,100,10,2.5,3.0,2024-01-01,2024-01-02,0,0", "ZK2,98,5,,4.0,2024-01-03,2024-01-04,3,4", "END"}
 End Module

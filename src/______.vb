@@ -20,7 +20,7 @@ Partial Public Class cls数据库管理器
         PubList本工程钻孔表集合.Clear()
 
         For i = 0 To dt工程钻孔信息.Rows.Count - 1
-            Dim tmp钻孔编号高程数据 As 钻孔编号高程数据结构
+            Dim tmp钻孔编号高程数据 As New 钻孔编号高程数据结构
             Try
                 tmp钻孔编号高程数据.zkbh = dt工程钻孔信息.Rows(i)("zkbh")
             Catch ex As Exception

@@ -51,7 +51,7 @@ Partial Public Class cls数据库管理器
             ' Object, which matches them without regard to case.
             For Each var As Object In varqueryresults
 
-                Dim var地层 As 基本数据.地层数据结构
+                Dim var地层 As New 基本数据.地层数据结构
 
                 var地层.TCZCBH = var.tczcbh
                 var地层.TCYCBH = var.tcycbh

@@ -22,6 +22,7 @@ Public Class 理正数据库测试
             Assert.Equal({"一般孔", "控制孔"}, 钻孔.Select(Function(s) s.钻孔深度类型.ToString))
             Dim 粉质黏土 = 管理器.本工程以地层编号进行分组的地层数据集合.Single(Function(s) s.TCBH = "2-0-0")
             Assert.Equal("粉质黏土", 粉质黏土.tcmc)
+            Assert.Null(粉质黏土.Descrip描述)
             With 粉质黏土.地层空间分布统计
                 Assert.Equal({93.0, 94.0, 96.5, 98.0, 1.5, 2.0, 3.5, 4.0}, {.地层最小底标高, .地层最大底标高, .地层最小顶标高, .地层最大顶标高, .地层最小顶埋深, .地层最大顶埋深, .地层最小厚度, .地层最大厚度})
             End With

@@ -313,6 +313,7 @@ Partial Public Class cls数据库管理器
                             .zkx = zkx
                             .zky = zky
                             .华宁勘察文件钻孔深度 = zknd
+                            .勘探深度 = zknd
                             .钻探开始日期 = kssj
                         End With
                         .PubList本工程钻孔表集合.Add(zktmp钻孔表)

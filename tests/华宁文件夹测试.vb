@@ -19,7 +19,7 @@ Public Class 华宁文件夹测试
             Assert.Empty(记录.消息)
             Assert.Equal(TorneRex.勘察数据格式.华宁, 私有成员(管理器, "_Pub勘察数据格式"))
             Dim 钻孔 As List(Of 钻孔编号高程数据结构) = 私有成员(管理器, "PubList本工程钻孔表集合")
-            Assert.Equal({100.0, 98.0}, 钻孔.Select(Function(s) s.zkbg))
+            Assert.Equal({"100 10", "98 5"}, 钻孔.Select(Function(s) $"{s.zkbg} {s.勘探深度}"))
             Dim 水位 As List(Of 水位数据结构) = 私有成员(管理器, "PubList本工程水位数据结构集合")
             Assert.Equal({"ZK1 初见水位 2.5", "ZK1 稳定水位 3", "ZK2 稳定水位 4"}, 水位.Select(Function(s) $"{s.钻孔号} {s.水位类型} {s.水位深度}"))
             Dim 地层 As List(Of 地层数据结构) = CType(私有成员(管理器, "PubList本工程地层数据集合"), IEnumerable(Of 地层数据结构)).OrderBy(Function(s) s.zkbh).ThenBy(Function(s) s.层底深度).ToList

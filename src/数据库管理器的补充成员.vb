@@ -119,6 +119,16 @@ Partial Public Class cls数据库管理器
         If File.Exists(str文件) Then sbreadHualin读华宁标贯(str文件, 是否写入数据表集)
         str文件 = $"{PubSaveFolder华宁工程文件夹}\TY.{Pub华宁文件名后缀}"
         If File.Exists(str文件) Then sbreadHualin读华宁取样(str文件, 是否写入数据表集)
+        ' 取样的土层编号和岩土名取自包含它的地层（工作量按岩土名区分岩样和土样）
+        For k As Integer = 0 To PubList本工程取样集合.Count - 1
+            Dim tmp取样 As 取样数据结构 = PubList本工程取样集合(k)
+            Dim lst地层 As List(Of 地层数据结构) = PubList本工程地层数据集合.ToList.FindAll(Function(a) 判定土层与取样数据一致性的函数(a, tmp取样))
+            If lst地层.Count > 0 Then
+                tmp取样.土层编号 = lst地层(0).TCBH
+                tmp取样.tymc = lst地层(0).tcmc
+                PubList本工程取样集合(k) = tmp取样
+            End If
+        Next
         For Each str动探文件 In 获取华宁符合指定起始字符的文件名集合("N63")
             sbreadHualin读华宁动探(str动探文件, 原位测试数据.动探类型.重型动力触探, 是否写入数据表集)
         Next

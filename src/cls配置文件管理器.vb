@@ -22,7 +22,7 @@ Public Class cls配置文件管理器
     Public 图例对照表 As New List(Of 基本数据.地层数据结构)
 
     Public Sub New()
-        For Each 行 In 读入配置文件("岩土统计参数设置.txt")
+        For Each 行 In 读入配置文件("岩土统计参数设置.txt").Skip(1)
             Dim 设置 As 统计相关.岩土统计参数设置
             Try
                 设置.岩土参数名 = 行(0)
@@ -50,7 +50,7 @@ Public Class cls配置文件管理器
             End Try
             岩土统计参数设置集合.Add(设置)
         Next
-        For Each 行 In 读入配置文件("图例对照表.txt")
+        For Each 行 In 读入配置文件("图例对照表.txt").Skip(1)
             Dim 图例 As 基本数据.地层数据结构
             Try
                 图例.tcmc = 行(0)
@@ -72,11 +72,11 @@ Public Class cls配置文件管理器
     End Sub
 
     ''' <summary>
-    ''' 读入以Tab分隔的配置文件，首行为表头，不计入
+    ''' 读入以Tab分隔的配置文件的各行，首行为表头
     ''' </summary>
     Private Function 读入配置文件(文件名 As String) As List(Of String())
         Try
-            Return IO.File.ReadAllLines($"{Pub配置文件夹}\{文件名}").Skip(1).Where(Function(s) s.Trim <> "").Select(Function(s) Split(s, vbTab)).ToList
+            Return IO.File.ReadAllLines($"{Pub配置文件夹}\{文件名}").Where(Function(s) s.Trim <> "").Select(Function(s) Split(s, vbTab)).ToList
         Catch ex As Exception
             MsgBox($"读取配置文件{文件名}出错。{Err.Description}")
             Return New List(Of String())
@@ -87,15 +87,7 @@ Public Class cls配置文件管理器
     ''' 读入系数表：第一行为各列的击数（首格为杆长的表头，记作0），以下每行为杆长及其各列系数
     ''' </summary>
     Private Function 读入系数表(文件名 As String) As List(Of Double())
-        Dim lst系数表 As New List(Of Double())
-        Try
-            For Each 行 In IO.File.ReadAllLines($"{Pub配置文件夹}\{文件名}").Where(Function(s) s.Trim <> "")
-                lst系数表.Add(Split(行, vbTab).Select(Function(s) If(IsNumeric(s), CDbl(s), 0.0)).ToArray)
-            Next
-        Catch ex As Exception
-            MsgBox($"读取配置文件{文件名}出错。{Err.Description}")
-        End Try
-        Return lst系数表
+        Return 读入配置文件(文件名).Select(Function(行) 行.Select(Function(s) If(IsNumeric(s), CDbl(s), 0.0)).ToArray).ToList
     End Function
 
     ''' <summary>

@@ -49,7 +49,7 @@ Partial Public Class cls数据库管理器
                 For Each Item In 查询结果
                     静探工作量项.静探孔数 = Item.钻孔数
                     静探工作量项.类型 = Item.type
-                    静探工作量项.进尺 = Item.进尺
+                    静探工作量项.进尺 = Item.进尺 * 0.1
 
                     .静探工作量.Add(静探工作量项)
                 Next

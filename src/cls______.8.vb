@@ -47,10 +47,10 @@ Partial Public Class cls数据库管理器
                     For Each pub某岩土名在某钻孔的地层 In lst对应某岩土名的地层
                         lst本岩土名对应于本钻孔的标贯数据.AddRange(PubList本工程标贯原始数据集合.FindAll(Function(ss As 原位测试数据.标贯数据结构)
                                                                                                 ' A record counts for this layer when its 标贯顶深度 to
-                                                                                                ' dsd interval overlaps the layer's top to bottom,
-                                                                                                ' inclusive at both ends. A record across a layer
-                                                                                                ' boundary is counted for both layers.
-                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.标贯顶深度 <= pub某岩土名在某钻孔的地层.层底深度 AndAlso ss.dsd >= pub某岩土名在某钻孔的地层.层顶深度
+                                                                                                ' dsd interval overlaps the layer's top to bottom by more
+                                                                                                ' than a point, depths rounded to 2 decimals. A record
+                                                                                                ' across a layer boundary is counted for both layers.
+                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso Math.Round(ss.标贯顶深度, 2) < Math.Round(pub某岩土名在某钻孔的地层.层底深度, 2) AndAlso Math.Round(ss.dsd, 2) > Math.Round(pub某岩土名在某钻孔的地层.层顶深度, 2)
                                                                                             End Function))
                     Next
                     If lst本岩土名对应于本钻孔的标贯数据.Count > 0 Then
@@ -222,9 +222,10 @@ Partial Public Class cls数据库管理器
                         lst本岩土名对应于本钻孔的动探数据.AddRange(PubList本工程动探原始数据集合.FindAll(Function(ss As 原位测试数据.动探数据结构)
                                                                                                 ' The record covers dsd minus the per-reading depth
                                                                                                 ' up to dsd. With the light type (0.3), dsd 2.4
-                                                                                                ' covers 2.1 to 2.4, and it counts for each layer
-                                                                                                ' whose top to bottom overlaps that range, ends included.
-                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.动探类型 = 动探类型 AndAlso ss.dsd - d每次贯入深度 <= pub某岩土名在某钻孔的地层.层底深度 AndAlso ss.dsd >= pub某岩土名在某钻孔的地层.层顶深度
+                                                                                                ' covers 2.1 to 2.4, and it counts for each layer whose
+                                                                                                ' top to bottom overlaps that range by more than a point,
+                                                                                                ' depths rounded to 2 decimals.
+                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.动探类型 = 动探类型 AndAlso Math.Round(ss.dsd - d每次贯入深度, 2) < Math.Round(pub某岩土名在某钻孔的地层.层底深度, 2) AndAlso Math.Round(ss.dsd, 2) > Math.Round(pub某岩土名在某钻孔的地层.层顶深度, 2)
                                                                                             End Function))
                     Next
                     If lst本岩土名对应于本钻孔的动探数据.Count > 0 Then

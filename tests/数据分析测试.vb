@@ -66,7 +66,7 @@ Public Class 数据分析测试
     End Sub
 
     ''' <summary>
-    ''' 钻探进尺的三种来源；全孔动探的钻孔不计入钻探孔数
+    ''' 钻探进尺的三种来源；全孔动探的钻孔不计入钻探孔数；静探每个记录0.1m
     ''' </summary>
     <Fact>
     Public Sub 钻探工作量的三种来源()
@@ -87,8 +87,28 @@ Public Class 数据分析测试
                        End Function
             Assert.Equal("10.5 1", 钻探(True, False))
             Assert.Equal("17 3", 钻探(False, True))
-            Assert.Equal("14 2", 钻探(False, False))
-            Assert.Equal("2 3", $"{管理器.勘察工作量.动探工作量.Single.进尺} {管理器.勘察工作量.实际施工钻孔数}")
+            Assert.Equal("14.9 2", 钻探(False, False))
+            Assert.Equal("2 0.1 3", $"{管理器.勘察工作量.动探工作量.Single.进尺} {管理器.勘察工作量.静探工作量.Single.进尺} {管理器.勘察工作量.实际施工钻孔数}")
+            Assert.Empty(记录.消息)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 止于层界的标贯、动探只计入所覆盖的地层；一个跨层界的标贯计入两层
+    ''' </summary>
+    <Fact>
+    Public Sub 止于层界的原位测试只计入所在地层()
+        Dim str文件夹 = 新文件夹()
+        Dim str数据库 = 建立理正数据库(str文件夹, 两个钻孔,
+            "INSERT INTO z_y_biaoguan (zkbh, bgdsd, bggc, bgjs, bgxzjs) VALUES ('ZK1', 2.3, 3, 10, 9), ('ZK1', 6, 6, 20, 18), ('ZK1', 6.15, 6, 30, 27)",
+            "INSERT INTO z_y_dongtan (zkbh, dtdsd, dtgc, dtjs, dtxzjs, dtlx) VALUES ('ZK1', 2, 2, 5, 4, 2), ('ZK1', 2.1, 2, 6, 5, 2), ('ZK1', 6.1, 6, 40, 30, 3)")
+        Using 记录 As New 消息框记录
+            Dim 管理器 As New cls数据库管理器(str数据库, "", str文件夹)
+            管理器.分析数据集合2获取本工程以地层编号进行分组的地层数据集合()
+            管理器.分析数据集合4统计原位测试成果()
+            管理器.分析数据集合5生成各层土的原位测试指标特征叙述()
+            Assert.Equal({"重型动力触探1", "标准贯入3 重型动力触探1", "标准贯入1 超重型动力触探1"},
+                         管理器.本工程以地层编号进行分组的地层数据集合.Select(Function(s) String.Join(" ", Regex.Matches(s.地层原位测试指标特征叙述, "共进行(\w+?\d+)次").Cast(Of Match).Select(Function(m) m.Groups(1).Value))))
             Assert.Empty(记录.消息)
         End Using
     End Sub
@@ -109,7 +129,7 @@ Public Class 数据分析测试
     End Sub
 
     ''' <summary>
-    ''' 标准值：按平均值取值；按回归修正取值时n≥6为γs·φm（γs的正负号按设置），n&lt;6时按平均值、最小值或最大值
+    ''' 标准值：按平均值取值；按回归修正取值时n≥6为γs·φm（γs的正负号按设置），n&lt;6时按平均值、最小值或最大值；全为0或全相等时标准差为0
     ''' </summary>
     <Fact>
     Public Sub 统计标准值的各种取值方式()
@@ -130,6 +150,8 @@ Public Class 数据分析测试
             Assert.Equal(20.0, 标准值(回归, 负, 标准值采用回归修正值时岩土参数频数不足6个时的处理方法.按平均值取值, 三个))
             Assert.Equal(10.0, 标准值(回归, 负, 标准值采用回归修正值时岩土参数频数不足6个时的处理方法.按最小值取值, 三个))
             Assert.Equal(30.0, 标准值(回归, 负, 标准值采用回归修正值时岩土参数频数不足6个时的处理方法.按最大值取值, 三个))
+            Assert.Equal(0.0, 标准值(回归, 负, 0, New List(Of Double)(New Double(5) {})))
+            Assert.Equal(13.9, 标准值(回归, 负, 0, Enumerable.Repeat(13.9, 6).ToList))
 
             Dim 统计 = New 一个岩土参数的统计及推荐取值管理器("N", New 地层数据结构, "标准贯入", 六个, 配置).统计参数
             Assert.Equal({6.0, 10, 20, 15, 3.7}, {统计.统计频数, 统计.最小值, 统计.最大值, 统计.平均值, 统计.标准差})

@@ -49,7 +49,7 @@ Public Class 理正数据库测试
                 Assert.Equal(1, .水位观测次数)
                 Assert.Equal(1, .标贯工作量.标贯次数)
                 Assert.Equal(0.2, .动探工作量.Single.进尺, 6)
-                Assert.Equal(1.0, .静探工作量.Single.进尺)
+                Assert.Equal(0.1, .静探工作量.Single.进尺, 6)
                 Assert.Equal(1, .波速孔数)
                 Assert.Equal(2, .取样总孔数)
                 ' 9x的岩样取自岩石试验表，土样为有岩土名而不含“岩”的取样

@@ -17,12 +17,12 @@ Namespace 统计相关
             Dim n As Integer = 数据集合.Count
             Dim 平均值 As Double = 数据集合.Average
             Dim 标准差 As Double = 0
-            If n > 1 Then 标准差 = Math.Sqrt((数据集合.Sum(Function(s) s * s) - n * 平均值 * 平均值) / (n - 1))
+            If n > 1 Then 标准差 = Math.Sqrt(数据集合.Sum(Function(s) (s - 平均值) ^ 2) / (n - 1))
             With 统计参数
                 .统计频数 = n
                 .最小值 = 数据集合.Min
                 .最大值 = 数据集合.Max
-                .变异系数 = 标准差 / 平均值
+                .变异系数 = If(平均值 = 0, 0, 标准差 / 平均值)
                 ' γs = 1 ± (1.704/√n + 4.678/n²)δ
                 Dim 正负号 As Integer = If(设置.计算修正系数时的正负号取值 = 回归计算修正系数时的正负号取值.正号, 1, -1)
                 .回归修正系数 = 1 + 正负号 * (1.704 / Math.Sqrt(n) + 4.678 / (n * n)) * .变异系数

@@ -48,9 +48,9 @@ Partial Public Class cls数据库管理器
                         lst本岩土名对应于本钻孔的标贯数据.AddRange(PubList本工程标贯原始数据集合.FindAll(Function(ss As 原位测试数据.标贯数据结构)
                                                                                                 ' A record counts for this layer when its 标贯顶深度 to
                                                                                                 ' dsd interval overlaps the layer's top to bottom by more
-                                                                                                ' than a point, depths rounded to 2 decimals. A record
-                                                                                                ' across a layer boundary is counted for both layers.
-                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso Math.Round(ss.标贯顶深度, 2) < Math.Round(pub某岩土名在某钻孔的地层.层底深度, 2) AndAlso Math.Round(ss.dsd, 2) > Math.Round(pub某岩土名在某钻孔的地层.层顶深度, 2)
+                                                                                                ' than a point. A record across a layer boundary is
+                                                                                                ' counted for both layers.
+                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso 判定深度区间与地层重叠的函数(ss.标贯顶深度, ss.dsd, pub某岩土名在某钻孔的地层)
                                                                                             End Function))
                     Next
                     If lst本岩土名对应于本钻孔的标贯数据.Count > 0 Then
@@ -223,9 +223,8 @@ Partial Public Class cls数据库管理器
                                                                                                 ' The record covers dsd minus the per-reading depth
                                                                                                 ' up to dsd. With the light type (0.3), dsd 2.4
                                                                                                 ' covers 2.1 to 2.4, and it counts for each layer whose
-                                                                                                ' top to bottom overlaps that range by more than a point,
-                                                                                                ' depths rounded to 2 decimals.
-                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.动探类型 = 动探类型 AndAlso Math.Round(ss.dsd - d每次贯入深度, 2) < Math.Round(pub某岩土名在某钻孔的地层.层底深度, 2) AndAlso Math.Round(ss.dsd, 2) > Math.Round(pub某岩土名在某钻孔的地层.层顶深度, 2)
+                                                                                                ' top to bottom overlaps that range by more than a point.
+                                                                                                Return ss.zkbh = pubLst钻孔表数据结构.zkbh AndAlso ss.动探类型 = 动探类型 AndAlso 判定深度区间与地层重叠的函数(ss.dsd - d每次贯入深度, ss.dsd, pub某岩土名在某钻孔的地层)
                                                                                             End Function))
                     Next
                     If lst本岩土名对应于本钻孔的动探数据.Count > 0 Then

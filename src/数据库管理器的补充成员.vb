@@ -28,6 +28,13 @@ Partial Public Class cls数据库管理器
     End Function
 
     ''' <summary>
+    ''' 原位测试所覆盖的顶深度至底深度与该地层重叠多于一点：深度取两位小数后比较，止于层界的不计入相邻地层
+    ''' </summary>
+    Private Function 判定深度区间与地层重叠的函数(顶深度 As Double, 底深度 As Double, 地层 As 地层数据结构) As Boolean
+        Return Math.Round(顶深度, 2) < Math.Round(地层.层底深度, 2) AndAlso Math.Round(底深度, 2) > Math.Round(地层.层顶深度, 2)
+    End Function
+
+    ''' <summary>
     ''' 直接剪切试验所用的取样：钻孔编号和取样编号相同
     ''' </summary>
     Private Function 判定土层名与取样数据一致性的函数(取样 As 取样数据结构, 直接剪切 As 直接剪切试验数据结构) As Boolean

@@ -77,6 +77,9 @@ Partial Public Class cls数据库管理器
                     PubDA数据库适配器_biaoguan.Update(PubdSet本工程数据库的表集, "z_y_biaoguan")
                     PubDA数据库适配器_jingtan.Update(PubdSet本工程数据库的表集, "z_y_jingtan")
                     PubDA数据库适配器_bosu.Update(PubdSet本工程数据库的表集, "z_y_bosu")
+                    PubDA数据库适配器_直接剪切.Update(PubdSet本工程数据库的表集, "z_c_zhijian")
+                    PubDA数据库适配器_竖向固结.Update(PubdSet本工程数据库的表集, "z_c_gujie")
+                    PubDA数据库适配器_采取率RQD.Update(PubdSet本工程数据库的表集, "z_g_yxrqd")
                 Catch ex As Exception
                     MsgBox("由于以下错误：" + Err.Description + "。刚刚输入的勘察原始数据没有成功更新到数据库，请返回数据录入模块，重新输入正确后再提交到数据库。")
                     Return False
@@ -92,7 +95,7 @@ Partial Public Class cls数据库管理器
             MsgBox(String.Format("发生以下错误：{0}", Err.Description))
             Return False
         Finally
-
+            If PubOleDbConn.State = ConnectionState.Open Then PubOleDbConn.Close()
         End Try
 
     End Function
@@ -286,7 +289,6 @@ Partial Public Class cls数据库管理器
             dtz_y_bosu.TableName = "z_y_bosu"
             PubDA数据库适配器_bosu.Fill(dtz_y_bosu)
             PubdSet本工程数据库的表集.Tables.Add(dtz_y_bosu)
-            If _打开进度面板 Then PubFrm进度面板.终止显示()
             If _打开进度面板 Then PubFrm进度面板.显示进度i("", 13)
             '采取率RQD表
             strSQL = "select * from z_g_yxrqd order by zkbh,yrsd asc"
@@ -306,6 +308,8 @@ Partial Public Class cls数据库管理器
             Return True
         Catch ex As Exception
             MsgBox("连接数据库_读入数据表集_生成原始数据集合_将数据库所有表读入dataset过程出错，错误描述：" + Err.Description)
+            If PubOleDbConn.State = ConnectionState.Open Then PubOleDbConn.Close()
+            If _打开进度面板 Then PubFrm进度面板.终止显示()
             Return False
         End Try
     End Function

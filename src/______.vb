@@ -7,7 +7,7 @@ Partial Public Class cls数据库管理器
     Private lbl取样深度警告信息 As String
     Private Pub使用钻孔表中的钻探深度字段 As Boolean
     ''' <summary>
-    ''' Builds one borehole record per row of z_c_zuankong. Layer data must already be loaded,
+    ''' Builds one borehole record per row of z_zuankong. Layer data must already be loaded,
     ''' because the explored depth is computed from it. Any field that fails to read keeps its
     ''' default value, and the row is still added.
     ''' </summary>
@@ -95,7 +95,7 @@ Partial Public Class cls数据库管理器
     End Sub
     ''' <summary>
     ''' Builds one consolidation record per row of z_c_gujie and advances the progress window once
-    ''' per row.
+    ''' per row. Each row starts from an empty record, so a field that fails to read stays empty.
     ''' </summary>
     Private Sub DataSet转换数据到固结试验集合()
 
@@ -109,6 +109,7 @@ Partial Public Class cls数据库管理器
         PubList本工程固结试验集合.Clear()
         For i As Integer = 0 To dt工程固结试验信息.Rows.Count - 1
             进度窗口显示进度i(i)
+            tmp固结试验 = New 竖向固结试验数据结构
             Try
                 tmp固结试验.zkbh = dt工程固结试验信息.Rows(i)("zkbh")
             Catch ex As Exception
@@ -164,6 +165,7 @@ Partial Public Class cls数据库管理器
 
             PubList本工程固结试验集合.Add(tmp固结试验)
         Next
+        隐藏进度窗口()
     End Sub
 
 
@@ -179,7 +181,7 @@ Partial Public Class cls数据库管理器
         PubList本工程直接剪切集合.Clear()
 
         For i = 0 To dt工程直剪试验信息.Rows.Count - 1
-            Dim tmp直接剪切试验 As 直接剪切试验数据结构
+            Dim tmp直接剪切试验 As New 直接剪切试验数据结构
             进度窗口显示进度i(i)
             Try
                 tmp直接剪切试验.zkbh = dt工程直剪试验信息.Rows(i)("zkbh")
@@ -254,10 +256,11 @@ Partial Public Class cls数据库管理器
         Dim ConcurrentBag本工程取样集合 = New ConcurrentBag(Of System.Data.DataRow)(dt工程取样信息.AsEnumerable)
         PubList本工程取样集合.Clear()
         Dim ConcurrentBag取样结果集合 As New ConcurrentBag(Of 取样数据结构)
+        Dim 已读入的取样编号 As New ConcurrentDictionary(Of Object, Boolean)
 
         Parallel.ForEach(ConcurrentBag本工程取样集合,
             Sub(row As DataRow)
-                If PubList本工程取样集合.Exists(Function(a As 取样数据结构) a.取样编号 = row("qybh")) Then
+                If Not 已读入的取样编号.TryAdd(row("qybh"), True) Then
                     MessageBox.Show(String.Format("第{0}行的取样编号重复，这有可能是本工程的取样信息从其它工程复制粘贴或者合并时，" &
                                     String.Format("未清理重叠钻孔{0}的原有信息而引起的，请打开本工程的取样表对该编号重复的行进行删除或者更新重叠钻孔信息并重新加入。", vbCrLf), row("qybh")))
                 Else
@@ -281,6 +284,11 @@ Partial Public Class cls数据库管理器
                         tmp取样数据.qysd = row("qysd")
                     Catch ex As Exception
                         调试输出("取样的取样深度数据读入出错" & ex.ToString)
+                    End Try
+                    Try
+                        tmp取样数据.QYCD取样长度 = row("qyhd")
+                    Catch ex As Exception
+                        调试输出("取样的取样长度数据读入出错" & ex.ToString)
                     End Try
                     Try
                         tmp取样数据.qysgd = row("qysgd")
@@ -362,7 +370,9 @@ Partial Public Class cls数据库管理器
 
                             Dim lbl状态提示 As String
                             Dim 状态提示 As 状态枚举
-                            lbl取样深度警告信息 = String.Format("{0} {1}报告单{2}的取样数据无法确定土层名称，原因是取样深度超出了钻孔的深度范围或者取样跨越了两个土层。", lbl取样深度警告信息, vbCrLf, tmp取样数据.取样编号)
+                            SyncLock Me
+                                lbl取样深度警告信息 = String.Format("{0} {1}报告单{2}的取样数据无法确定土层名称，原因是取样深度超出了钻孔的深度范围或者取样跨越了两个土层。", lbl取样深度警告信息, vbCrLf, tmp取样数据.取样编号)
+                            End SyncLock
                             状态提示 = 状态枚举.警告数据范围超出
                             调试输出(debug状态提示(状态提示) & "报告单" & tmp取样数据.取样编号 & lbl状态提示)
 
@@ -376,7 +386,7 @@ Partial Public Class cls数据库管理器
                 End If
             End Sub)
         ' The collection is replaced only after every row has been processed, so during the loop
-        ' it stays as cleared above.
+        ' it stays as cleared above; repeated sample numbers are found through 已读入的取样编号.
         PubList本工程取样集合 = ConcurrentBag取样结果集合.ToList
     End Sub
 End Class

@@ -13,7 +13,7 @@ Partial Public Class cls数据库管理器
         显示进度窗口并设置进度最小最大和初始值("正在生成岩石取样集合...", dt.Rows.Count, 0, 0)
         PubList本工程岩石取样集合.Clear()
         For i = 0 To dt.Rows.Count - 1
-            Dim tmp原岩取样数据 As 室内试验.取样数据结构
+            Dim tmp原岩取样数据 As New 室内试验.取样数据结构
             进度窗口显示进度i(i)
             Try
                 tmp原岩取样数据.zkbh = dt.Rows(i).Item("zkbh")
@@ -211,11 +211,12 @@ Partial Public Class cls数据库管理器
 
         Dim dt = New DataTable
         dt = PubdSet本工程数据库的表集.Tables("z_y_jingtan")
-        ' One instance is filled for every row, so a field whose read fails keeps the value from
-        ' the previous row. The RQD and wave-velocity loaders below follow the same pattern.
+        ' One instance is emptied for every row, so a field whose read fails stays empty rather
+        ' than keeping the previous row's value. The RQD and wave-velocity loaders below do the same.
         Dim tmp静探原始数据 As New 原位测试数据.静探数据结构
         PubList本工程静探原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
+            tmp静探原始数据 = New 原位测试数据.静探数据结构
 
             Try
                 tmp静探原始数据.zkbh = dt.Rows(i).Item("zkbh")
@@ -269,6 +270,7 @@ Partial Public Class cls数据库管理器
         Dim tmp采取率RQD原始测试数据 As New 基本数据.stru取芯
         PubList本工程采取率RQD原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
+            tmp采取率RQD原始测试数据 = New 基本数据.stru取芯
             Try
                 tmp采取率RQD原始测试数据.zkbh = dt.Rows(i).Item("zkbh")
             Catch ex As Exception
@@ -300,6 +302,7 @@ Partial Public Class cls数据库管理器
         Dim tmp体波波速原始测试数据 As New 原位测试数据.体波波速数据结构
         PubList本工程体波波速原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
+            tmp体波波速原始测试数据 = New 原位测试数据.体波波速数据结构
             Try
 
                 tmp体波波速原始测试数据.zkbh = dt.Rows(i).Item("zkbh")

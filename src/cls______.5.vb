@@ -23,7 +23,7 @@ Partial Public Class cls数据库管理器
             For i As Integer = 0 To dbTable.Rows.Count - 1
                 Dim cl剖面 As New 勘察方案说明.cls地质剖面
                 With cl剖面
-                    Dim pxkh() As String
+                    Dim pxkh() As String = {}
                     Try
                         .剖面名称 = dbTable.Rows(i).Item("pxbh")
                     Catch ex As Exception
@@ -34,8 +34,8 @@ Partial Public Class cls数据库管理器
                     Catch ex As Exception
 
                     End Try
-                    ' Only lines with at least two boreholes are filled; a single-borehole line is
-                    ' still added, but with no boreholes and no spacings.
+                    ' Only lines with at least two boreholes are filled; a single-borehole line, or one
+                    ' with no borehole list, is still added, but with no boreholes and no spacings.
                     If UBound(pxkh) > 0 Then
                         For j As Integer = 0 To UBound(pxkh)
                             Dim curzk As 基本数据.钻孔编号高程数据结构 = PubList本工程钻孔表集合.Find(Function(zk) zk.zkbh = pxkh(j))
@@ -74,7 +74,7 @@ Partial Public Class cls数据库管理器
         PubList本工程标贯原始数据集合.Clear()
 
         For i As Integer = 0 To dbTable.Rows.Count - 1
-            Dim cldb As 原位测试数据.标贯数据结构
+            Dim cldb As New 原位测试数据.标贯数据结构
             Try
                 cldb.zkbh = dbTable.Rows(i).Item("zkbh")
             Catch ex As Exception
@@ -122,7 +122,7 @@ Partial Public Class cls数据库管理器
         PubList本工程水位数据结构集合.Clear()
 
         For i As Integer = 0 To dbTable.Rows.Count - 1
-            Dim cl水位 As 基本数据.水位数据结构
+            Dim cl水位 As New 基本数据.水位数据结构
             Try
                 cl水位.钻孔号 = dbTable.Rows(i).Item("zkbh")
             Catch ex As Exception

@@ -4,25 +4,24 @@ Imports Mono.Data.Sqlite
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' 关闭测试中弹出的模态消息框，并记下其文字
+''' 关闭测试中弹出的模态消息框（也关闭工作线程上弹出的），并记下其文字
 ''' </summary>
 Public Class 消息框记录
     Implements IDisposable
     Public ReadOnly 消息 As New List(Of String)
-    Private WithEvents 定时器 As New Timer With {.Interval = 50}
+    Private ReadOnly 已关闭 As New HashSet(Of Form)
+    Private ReadOnly 定时器 As New Threading.Timer(AddressOf 关闭模态窗口, Nothing, 50, 50)
 
-    Public Sub New()
-        定时器.Start()
-    End Sub
-
-    Private Sub 关闭模态窗口(sender As Object, e As EventArgs) Handles 定时器.Tick
-        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
-            If frm.Modal Then
-                Dim fld = frm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                If fld IsNot Nothing Then 消息.Add(CStr(fld.GetValue(frm)))
-                frm.Close()
-            End If
-        Next
+    Private Sub 关闭模态窗口(state As Object)
+        SyncLock 已关闭
+            For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
+                If frm.Modal AndAlso frm.IsHandleCreated AndAlso 已关闭.Add(frm) Then
+                    Dim fld = frm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                    If fld IsNot Nothing Then SyncLock 消息 : 消息.Add(CStr(fld.GetValue(frm))) : End SyncLock
+                    frm.BeginInvoke(New MethodInvoker(AddressOf frm.Close))
+                End If
+            Next
+        End SyncLock
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

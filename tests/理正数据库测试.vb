@@ -65,7 +65,7 @@ Public Class 理正数据库测试
     <Fact>
     Public Sub 理正8x数据库按岩土名区分岩样且保留地层外的取样()
         Dim str文件夹 = 新文件夹()
-        Dim str数据库 = 建立理正数据库(str文件夹, 各表数据, "DROP TABLE version")
+        Dim str数据库 = 建立理正数据库(str文件夹, 各表数据, "DROP TABLE version", "UPDATE z_c_quyang SET qyhd = 0.3 WHERE qybh = 1")
         Using 记录 As New 消息框记录
             Dim 管理器 As New cls数据库管理器(str数据库, "", str文件夹)
             管理器.分析数据集合3计算勘察工作量类()
@@ -73,8 +73,50 @@ Public Class 理正数据库测试
             Assert.Null(管理器.PubdSet本工程数据库的表集.Tables("t_yanshi"))
             Dim 取样 As List(Of 室内试验.取样数据结构) = 私有成员(管理器, "PubList本工程取样集合")
             Assert.Null(取样.Single(Function(s) s.取样编号 = 3).土层编号)
+            Assert.Equal(0.3, 取样.Single(Function(s) s.取样编号 = 1).QYCD取样长度)
             Assert.Equal(2, 管理器.勘察工作量.取样总孔数)
             Assert.Equal({1, 1}, 管理器.勘察工作量.取样工作量.Select(Function(s) s.件数))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 读不出的字段为空，不取上一行的值；没有钻孔列表的剖线仍读入，其后的剖线也读入
+    ''' </summary>
+    <Fact>
+    Public Sub 读不出的字段不取上一行的值()
+        Dim str文件夹 = 新文件夹()
+        Dim str数据库 = 建立理正数据库(str文件夹, 两个钻孔, "INSERT INTO version VALUES ('9.0')",
+            "INSERT INTO z_y_biaoguan (zkbh, bgdsd, bggc, bgjs, bgxzjs) VALUES ('ZK1', 4.3, 6, 20, 18), ('ZK1', 5.3, 6, 22, NULL)",
+            "INSERT INTO z_g_shuiwei (zkbh, swsd, swch) VALUES ('ZK1', 3.2, 1), ('ZK2', NULL, NULL)",
+            "INSERT INTO t_yanshi (zkbh, qybh, qysdtop, qycd, hsl) VALUES ('ZK1', 4, 8, 0.2, 5), ('ZK1', 5, 20, 0.2, NULL)",
+            "INSERT INTO p_pouxian (pxbh, pxkh) VALUES ('0-0', NULL), ('1-1', 'ZK1,ZK2'), ('2-2', NULL)",
+            "INSERT INTO z_y_jingtan (zkbh, jtdsd, jtlx, jtztzl) VALUES ('ZK2', 0.1, 2, 3.5), ('ZK2', 0.2, NULL, NULL)",
+            "INSERT INTO z_g_yxrqd (zkbh, yrsd, yrcql, yrrqd) VALUES ('ZK1', 8, 90, 60), ('ZK1', 9, NULL, NULL)",
+            "INSERT INTO z_y_bosu (zkbh, bssd, bshbs) VALUES ('ZK1', 1, 150), ('ZK1', 2, NULL)")
+        Using 记录 As New 消息框记录
+            Dim 管理器 As New cls数据库管理器(str数据库, "", str文件夹)
+            Assert.Empty(记录.消息)
+            Assert.Equal({18.0, 0.0}, CType(私有成员(管理器, "PubList本工程标贯原始数据集合"), List(Of 原位测试数据.标贯数据结构)).Select(Function(s) s.bgxzjs))
+            Assert.Equal({"3.2 1", "0 0"}, CType(私有成员(管理器, "PubList本工程水位数据结构集合"), List(Of 水位数据结构)).Select(Function(s) $"{s.水位深度} {s.地下水层号}"))
+            Assert.Equal({"泥岩 5", " 0"}, CType(私有成员(管理器, "PubList本工程岩石取样集合"), List(Of 室内试验.取样数据结构)).Select(Function(s) $"{s.tymc} {s.天然含水率}"))
+            Assert.Equal({"0-0 0", "1-1 2", "2-2 0"}, CType(私有成员(管理器, "PubList本工程剖面号集合"), List(Of 勘察方案说明.cls地质剖面)).Select(Function(s) $"{s.剖面名称} {s.相关钻孔集合.Count}"))
+            Assert.Equal({3.5, 0.0}, CType(私有成员(管理器, "PubList本工程静探原始数据集合"), List(Of 原位测试数据.静探数据结构)).Select(Function(s) s.qc))
+            Assert.Equal({60.0, 0.0}, CType(私有成员(管理器, "PubList本工程采取率RQD原始数据集合"), List(Of stru取芯)).Select(Function(s) s.rqd))
+            Assert.Equal({150.0, 0.0}, CType(私有成员(管理器, "PubList本工程体波波速原始数据集合"), List(Of 原位测试数据.体波波速数据结构)).Select(Function(s) s.横波波速))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' 取样编号重复的行显示消息，只读入一个
+    ''' </summary>
+    <Fact>
+    Public Sub 取样编号重复时显示消息()
+        Dim str文件夹 = 新文件夹()
+        Dim str数据库 = 建立理正数据库(str文件夹, 两个钻孔, "INSERT INTO z_c_quyang (zkbh, qybh, qysd) VALUES ('ZK1', 1, 3), ('ZK1', 1, 4)")
+        Using 记录 As New 消息框记录
+            Dim 管理器 As New cls数据库管理器(str数据库, "", str文件夹)
+            Assert.StartsWith("第1行的取样编号重复", 记录.消息.Single)
+            Assert.Single(CType(私有成员(管理器, "PubList本工程取样集合"), List(Of 室内试验.取样数据结构)))
         End Using
     End Sub
 
@@ -102,9 +144,17 @@ Public Class 理正数据库测试
                 新行("zkbg") = 97
                 .Rows.Add(新行)
             End With
+            For Each 表名 In {"z_c_zhijian", "z_c_gujie", "z_g_yxrqd"}
+                With 管理器.PubdSet本工程数据库的表集.Tables(表名)
+                    Dim 新行 = .NewRow
+                    新行("zkbh") = "ZK1"
+                    .Rows.Add(新行)
+                End With
+            Next
             Assert.True(管理器.将数据更新到数据库(TorneRex.enum更新到数据库的方式.从表集更新到数据库))
             Assert.Equal(101.5, 查询(str数据库, "SELECT zkbg FROM z_zuankong WHERE zkbh = 'ZK1'"))
             Assert.Equal(97.0, 查询(str数据库, "SELECT zkbg FROM z_zuankong WHERE zkbh = 'ZK3'"))
+            Assert.Equal(3L, 查询(str数据库, "SELECT (SELECT count(*) FROM z_c_zhijian) + (SELECT count(*) FROM z_c_gujie) + (SELECT count(*) FROM z_g_yxrqd)"))
             管理器.重新打开理正数据库()
             Dim 钻孔 As List(Of 钻孔编号高程数据结构) = 私有成员(管理器, "PubList本工程钻孔表集合")
             Assert.Equal({101.5, 98.0, 97.0}, 钻孔.Select(Function(s) s.zkbg))

@@ -136,7 +136,7 @@ Partial Public Class cls数据库管理器
                     If PubList本工程取样集合.FindAll(Function(s As 取样数据结构) s.tymc <> "" And Not s.tymc Like "*岩*").Count > 0 Then
                         Dim 土样工作量 As 取样工作量数据结构
                         土样工作量.件数 = PubList本工程取样集合.FindAll(Function(s As 取样数据结构) s.tymc <> "" And Not s.tymc Like "*岩*").Count
-                        查询结果 = From i In PubList本工程取样集合 Where Not i.tymc Like "*岩*" Group By keyy = New With {Key i.zkbh} Into gg = Group
+                        查询结果 = From i In PubList本工程取样集合 Where i.tymc <> "" And Not i.tymc Like "*岩*" Group By keyy = New With {Key i.zkbh} Into gg = Group
                         土样工作量.取样孔数 = 计算一个枚举序列的个数(查询结果)
                         土样工作量.类型 = 取样类型.原状土样
                         .取样工作量.Add(土样工作量)

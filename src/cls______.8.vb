@@ -93,6 +93,7 @@ Partial Public Class cls数据库管理器
 
             frm进度条窗口.终止显示()
         Catch ex As Exception
+            frm进度条窗口.终止显示()
             MsgBox($"统计标贯出错。{Err.Description}")
         End Try
 
@@ -273,7 +274,7 @@ Partial Public Class cls数据库管理器
                 End If
             Next
         Catch ex As Exception
-
+            MsgBox($"统计动探出错。{Err.Description}")
         End Try
 
     End Sub

@@ -80,6 +80,7 @@ Public Class 公共函数测试
     Public Sub 粒径组成和取样的物理指标()
         Dim 粒径 = Function(含量 As Double()) New cls粒径(含量.Select(Function(s) New 粒径组成 With {.粒径含量 = s}).ToList).粒径组成数据是否合理
         Assert.True(粒径({30, 70}))
+        Assert.True(粒径({0.1, 64.1, 35.8}))
         Assert.False(粒径({30, 60}))
         Assert.False(粒径({}))
         Dim 取样 As New 取样数据结构 With {.天然含水率 = 30, .塑限 = 20, .液限 = 40}

@@ -94,6 +94,7 @@ Partial Public Class cls数据库管理器
                     ' restart for each borehole.
                     dRow("qybh") = i + 1
                     dRow("qylx") = enumQYLX
+                    dRow("qysd") = dblqysd
                     dRow("qyhd") = dblqyhd
                     PubdSet本工程数据库的表集.Tables("z_c_quyang").Rows.Add(dRow)
                 End If
@@ -206,6 +207,9 @@ Partial Public Class cls数据库管理器
                     ' Chinese text.
                     pubstr各行字符 = File.ReadAllLines(strFile, System.Text.Encoding.GetEncoding("GBK")).ToList
                     For Each line In pubstr各行字符
+                        ' A blank line, or one with no description after a colon, is skipped, and
+                        ' the other lines and files are still read.
+                        If Split(line, ":").Length < 2 AndAlso Split(line, "：").Length < 2 Then Continue For
                         ' -1 marks a level that the conversion has not set.
                         Dim zcbh As Integer = -1
                         Dim ycbh As Integer = -1
@@ -392,7 +396,7 @@ Partial Public Class cls数据库管理器
                         drRow("tczcbh") = zcbh
                         drRow("tcycbh") = ycbh
                         drRow("tccycbh") = cycbh
-                        Dim DBLtccdsd As Double = pubstr各字符(2)
+                        Dim DBLtccdsd As Double = struTuCeng.层底深度
                         drRow("tccdsd") = DBLtccdsd
                         PubdSet本工程数据库的表集.Tables("z_g_tuceng").Rows.Add(drRow)
 

@@ -256,10 +256,10 @@ Partial Public Class cls数据库管理器
                         Exit For
                     Else
                         Dim zkbh As String
-                        Dim zkbg As Double
-                        Dim zkx As Double
-                        Dim zky As Double
-                        Dim zknd As Double
+                        Dim zkbg As Double = 0
+                        Dim zkx As Double = 0
+                        Dim zky As Double = 0
+                        Dim zknd As Double = 0
                         Dim kssj As String
                         Dim swrq As String
                         Try
@@ -295,7 +295,7 @@ Partial Public Class cls数据库管理器
                             MsgBox("读取华宁钻孔表第" & i + 1 & "行数据出错" & Err.Description)
                             Exit Sub
                         End Try
-                        Dim swsd As Double
+                        Dim swsd As Double = 0
                         If IsNumeric(lstData(3)) Then
 
                             swsd = CType(lstData(3), Double)
@@ -384,7 +384,7 @@ Partial Public Class cls数据库管理器
 
                 ' The file holds pairs of lines. The first line of a pair goes to jtztzl and the
                 ' second to jtcmz.
-                For i As Integer = 0 To (lines.Count / 2) - 1
+                For i As Integer = 0 To (lines.Count \ 2) - 1
                     Dim ztzl As Double
                     Dim cmz As Double
                     Try
@@ -406,27 +406,30 @@ Partial Public Class cls数据库管理器
                         MsgBox(zkbh & "双桥静探文件第" & i * 2 & "数据格式错误" & Err.Description)
                         Exit Sub
                     End Try
-                    Dim drJt As DataRow = Me.PubdSet本工程数据库的表集.Tables("z_y_jingtan").NewRow
-                    drJt("zkbh") = zkbh
-                    drJt("jtdsd") = dsdjt
-                    drJt("jtztzl") = ztzl
-                    drJt("jtcmz") = cmz
-                    drJt("jtlx") = 2
-                    Me.PubdSet本工程数据库的表集.Tables("z_y_jingtan").Rows.Add(drJt)
-                    Try
-                        ' Each row is saved as soon as it is added. After a failure, rows already
-                        ' saved stay in the database.
-                        Me.PubDA数据库适配器_jingtan.Update(Me.PubdSet本工程数据库的表集, "z_y_jingtan")
-                    Catch ex As Exception
-                        MsgBox(zkbh & "静探文件第" & i + 1 & "行写入数据库出错" & Err.Description)
-                        Exit Sub
-                    End Try
+                    If 是否写入数据表集 Then
+                        Dim drJt As DataRow = Me.PubdSet本工程数据库的表集.Tables("z_y_jingtan").NewRow
+                        drJt("zkbh") = zkbh
+                        drJt("jtdsd") = dsdjt
+                        drJt("jtztzl") = ztzl
+                        drJt("jtcmz") = cmz
+                        drJt("jtlx") = 2
+                        Me.PubdSet本工程数据库的表集.Tables("z_y_jingtan").Rows.Add(drJt)
+                        Try
+                            ' Each row is saved as soon as it is added. After a failure, rows already
+                            ' saved stay in the database.
+                            Me.PubDA数据库适配器_jingtan.Update(Me.PubdSet本工程数据库的表集, "z_y_jingtan")
+                        Catch ex As Exception
+                            MsgBox(zkbh & "静探文件第" & i + 1 & "行写入数据库出错" & Err.Description)
+                            Exit Sub
+                        End Try
+                    End If
 
                     dsdjt += 0.1
                 Next
 
             Catch ex As Exception
-                '如果是空文件不报错
+                '空文件不报错（没有数据行）；文件不能读入或写入表出错时显示消息
+                MsgBox($"读取华宁双桥静探文件出错。{Err.Description}")
             End Try
         End With
     End Sub
@@ -474,6 +477,10 @@ Partial Public Class cls数据库管理器
                             dtgc = Trim(lstData(0))
                             dtjslari = Trim(lstData(1))
                             dtlx = 动探类型
+                        Else
+                            ' A negative first field is no reading: the line is skipped, and the
+                            ' depths of the lines after it still follow their row index.
+                            Continue For
                         End If
                     Catch ex As Exception
                         MsgBox(String.Format("数据库第{0}行数据格式错误。{1}", i + 1, Err.Description))

@@ -75,6 +75,27 @@ Public Class 华宁文件夹测试
         End Using
     End Sub
 
+    ''' <summary>
+    ''' 钻孔的空字段不取上一行的值；动探的负值行不读入；土层描述文件中的空行跳过，其后的描述仍读入
+    ''' </summary>
+    <Fact>
+    Public Sub 空字段负值行和空行()
+        Using 记录 As New 消息框记录
+            Dim 管理器 As New cls数据库管理器(建立华宁文件夹(
+                {"ZK.dat", "ZK1,100,10,2.5,3.0,2024-01-01,2024-01-02,7,8", "ZK2,,,,,2024-01-03,2024-01-04,,", "END"},
+                {"TC.dat", "ZK1,2,10", "END"},
+                {"ZNZK1.dat", "", "2,粉质黏土:灰褐色，可塑"},
+                {"N63ZK1.dat", "4,10", "-1,5", "4,12", "END,END"}), 华宁对照文件())
+            Assert.Empty(记录.消息)
+            Dim 钻孔 As List(Of 钻孔编号高程数据结构) = 私有成员(管理器, "PubList本工程钻孔表集合")
+            Assert.Equal({"100 10 7 8", "0 0 0 0"}, 钻孔.Select(Function(s) $"{s.zkbg} {s.勘探深度} {s.zkx} {s.zky}"))
+            Dim 动探 As List(Of 动探数据结构) = 私有成员(管理器, "PubList本工程动探原始数据集合")
+            Assert.Equal({"0.1 10", "0.3 12"}, 动探.Select(Function(s) $"{Math.Round(s.dsd, 6)} {s.dtjs}"))
+            Dim 地层 As IEnumerable(Of 地层数据结构) = 私有成员(管理器, "PubList本工程地层数据集合")
+            Assert.Equal("灰褐色，可塑", 地层.Single.Descrip描述)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub 写入华宁文件夹后可读回()
         Dim str文件夹 = 建立华宁文件夹(各文件)

@@ -85,10 +85,6 @@ Partial Public Class cls数据库管理器
                     Return False
                 End Try
 
-                If PubOleDbConn.State = ConnectionState.Open Then
-                    PubOleDbConn.Close()
-                End If
-
                 Return True
             End If
         Catch ex As Exception

@@ -102,14 +102,13 @@ Partial Public Class cls数据库管理器
         Dim dt工程固结试验信息 As New DataTable
         dt工程固结试验信息 = PubdSet本工程数据库的表集.Tables("z_c_gujie")
         显示进度窗口并设置进度最小最大和初始值("正在生成固结试验集合...", dt工程固结试验信息.Rows.Count, 0, 0)
-        Dim tmp固结试验 As 竖向固结试验数据结构
 
         ' Cleared first so that loading again replaces the records instead of appending
         ' duplicates.
         PubList本工程固结试验集合.Clear()
         For i As Integer = 0 To dt工程固结试验信息.Rows.Count - 1
+            Dim tmp固结试验 As New 竖向固结试验数据结构
             进度窗口显示进度i(i)
-            tmp固结试验 = New 竖向固结试验数据结构
             Try
                 tmp固结试验.zkbh = dt工程固结试验信息.Rows(i)("zkbh")
             Catch ex As Exception

@@ -211,12 +211,11 @@ Partial Public Class cls数据库管理器
 
         Dim dt = New DataTable
         dt = PubdSet本工程数据库的表集.Tables("z_y_jingtan")
-        ' One instance is emptied for every row, so a field whose read fails stays empty rather
-        ' than keeping the previous row's value. The RQD and wave-velocity loaders below do the same.
-        Dim tmp静探原始数据 As New 原位测试数据.静探数据结构
+        ' Each row starts from a new instance, so a field whose read fails stays empty rather than
+        ' keeping the previous row's value. The RQD and wave-velocity loaders below do the same.
         PubList本工程静探原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
-            tmp静探原始数据 = New 原位测试数据.静探数据结构
+            Dim tmp静探原始数据 As New 原位测试数据.静探数据结构
 
             Try
                 tmp静探原始数据.zkbh = dt.Rows(i).Item("zkbh")
@@ -267,10 +266,9 @@ Partial Public Class cls数据库管理器
     Private Sub DataSet转换数据到采取率RQD集合()
         Dim dt = New DataTable
         dt = PubdSet本工程数据库的表集.Tables("z_g_yxrqd")
-        Dim tmp采取率RQD原始测试数据 As New 基本数据.stru取芯
         PubList本工程采取率RQD原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
-            tmp采取率RQD原始测试数据 = New 基本数据.stru取芯
+            Dim tmp采取率RQD原始测试数据 As New 基本数据.stru取芯
             Try
                 tmp采取率RQD原始测试数据.zkbh = dt.Rows(i).Item("zkbh")
             Catch ex As Exception
@@ -299,10 +297,9 @@ Partial Public Class cls数据库管理器
     Private Sub DataSet转换数据到波速集合()
         Dim dt = New DataTable
         dt = PubdSet本工程数据库的表集.Tables("z_y_bosu")
-        Dim tmp体波波速原始测试数据 As New 原位测试数据.体波波速数据结构
         PubList本工程体波波速原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
-            tmp体波波速原始测试数据 = New 原位测试数据.体波波速数据结构
+            Dim tmp体波波速原始测试数据 As New 原位测试数据.体波波速数据结构
             Try
 
                 tmp体波波速原始测试数据.zkbh = dt.Rows(i).Item("zkbh")

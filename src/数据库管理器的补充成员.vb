@@ -71,13 +71,12 @@ Partial Public Class cls数据库管理器
                 MsgBox($"由于以下错误：{Err.Description}。{表名}的数据没有成功更新到数据库。")
                 Return False
             End Try
-            If PubOleDbConn.State = ConnectionState.Open Then
-                PubOleDbConn.Close()
-            End If
             Return True
         Catch ex As Exception
             MsgBox(String.Format("发生以下错误：{0}", Err.Description))
             Return False
+        Finally
+            If PubOleDbConn.State = ConnectionState.Open Then PubOleDbConn.Close()
         End Try
     End Function
 

@@ -17,7 +17,7 @@ Public Class 消息框记录
             For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList
                 If frm.Modal AndAlso frm.IsHandleCreated AndAlso 已关闭.Add(frm) Then
                     Dim fld = frm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                    If fld IsNot Nothing Then SyncLock 消息 : 消息.Add(CStr(fld.GetValue(frm))) : End SyncLock
+                    If fld IsNot Nothing Then 消息.Add(CStr(fld.GetValue(frm)))
                     frm.BeginInvoke(New MethodInvoker(AddressOf frm.Close))
                 End If
             Next

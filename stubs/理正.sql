@@ -1,5 +1,5 @@
 -- Stand-in schema of a 理正 project database (an Access file in the real program), as the
--- library reads it: the tables and columns that Module2.vb's selects and the loaders name.
+-- library reads it: the tables and columns that cls数据库管理器.理正数据库读写.vb's selects and the loaders name.
 -- stubs/OleDb.vb opens such a file as SQLite. Numeric columns are DOUBLE and each table has a
 -- primary key, so that the command builder can write changed rows back.
 CREATE TABLE version (ver TEXT PRIMARY KEY);

@@ -199,30 +199,30 @@ Partial Public Class cls数据库管理器
     ''' 需要在地层一览表设计完成后进行
     ''' </summary>
     Private Function 查询上次保存DGV地层一览表字段(tcbh As String, HeaderText As String) As String
-        Dim dgv477Row As New DGV地层一览表CellInRow与行列索引
-        dgv477Row.DGV地层一览表CellInRow的地层编号 = tcbh
-        dgv477Row.DGV地层一览表CellInRow的HeaderText = HeaderText
+        Dim dgv地层一览表单元格 As New DGV地层一览表CellInRow与行列索引
+        dgv地层一览表单元格.DGV地层一览表CellInRow的地层编号 = tcbh
+        dgv地层一览表单元格.DGV地层一览表CellInRow的HeaderText = HeaderText
 
         ' At least a header line and one data row are needed. Otherwise the function returns
         ' Nothing.
         If PubLstDGV地层一览表保存文件.Count > 1 Then
 
-            ' 创建 Row477Matcher 的实例
-            Dim row477Matcher As New Row477Matcher With {.PubDGV地层一览表CellInRow = dgv477Row}
+            ' 创建 DGV地层一览表行匹配器 的实例
+            Dim 行匹配器 As New DGV地层一览表行匹配器 With {.PubDGV地层一览表CellInRow = dgv地层一览表单元格}
 
             ' Column positions are taken from the header names rather than fixed indexes, so the
             ' file's column order can vary.
             Dim lst表头 As List(Of String) = Split(PubLstDGV地层一览表保存文件.First, vbTab).ToList
 
             ' 获取 HeaderText 的索引
-            Dim headerTextIndex As Integer = lst表头.FindIndex(AddressOf row477Matcher.PubDGV地层一览表CellInRow.PredicateDGV地层一览表段落HeaderText)
+            Dim headerTextIndex As Integer = lst表头.FindIndex(AddressOf 行匹配器.PubDGV地层一览表CellInRow.PredicateDGV地层一览表段落HeaderText)
 
             ' 获取 "地层编号" 的索引
-            row477Matcher.DGV地层一览表CellInRow的地层编号index = lst表头.FindIndex(Function(ss) ss = "地层编号")
+            行匹配器.DGV地层一览表CellInRow的地层编号index = lst表头.FindIndex(Function(ss) ss = "地层编号")
 
 
             ' 查找第一个第"dgv地层一览表CellInRow.地层编号"列等于相应地层编号的行
-            Dim 指定行 As String = PubLstDGV地层一览表保存文件.Find(AddressOf row477Matcher.PredicateDGV地层一览表指定行Byte到Index)
+            Dim 指定行 As String = PubLstDGV地层一览表保存文件.Find(AddressOf 行匹配器.PredicateDGV地层一览表指定行Byte到Index)
 
             ' 获取指定行中的HeaderText列指定的值
             Dim 返回列表中的值 As String = Split(指定行, vbTab)(headerTextIndex)

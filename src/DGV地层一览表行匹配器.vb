@@ -1,7 +1,7 @@
 ''' <summary>
 ''' 在地层一览表保存文件中查找单元格所在的行
 ''' </summary>
-Public Class Row477Matcher
+Public Class DGV地层一览表行匹配器
     Public PubDGV地层一览表CellInRow As DGV地层一览表CellInRow与行列索引
     Public DGV地层一览表CellInRow的地层编号index As Integer
 

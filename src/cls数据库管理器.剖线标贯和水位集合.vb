@@ -14,8 +14,7 @@ Partial Public Class cls数据库管理器
     ''' Needs the borehole list loaded first, because boreholes are matched by their number.
     ''' </summary>
     Private Sub DataSet转换数据到剖线集合()
-        Dim dbTable As New DataTable
-        dbTable = PubdSet本工程数据库的表集.Tables("p_pouxian")
+        Dim dbTable As DataTable = PubdSet本工程数据库的表集.Tables("p_pouxian")
 
         ' Clearing first lets a reload replace the list rather than add duplicates.
         PubList本工程剖面号集合.Clear()
@@ -68,8 +67,7 @@ Partial Public Class cls数据库管理器
     '定义工程的所有标贯数据结构的集合
 
     Private Sub DataSet转换数据到标贯集合()
-        Dim dbTable As New DataTable
-        dbTable = PubdSet本工程数据库的表集.Tables("z_y_biaoguan")
+        Dim dbTable As DataTable = PubdSet本工程数据库的表集.Tables("z_y_biaoguan")
 
         PubList本工程标贯原始数据集合.Clear()
 
@@ -115,8 +113,7 @@ Partial Public Class cls数据库管理器
     '定义工程的所有水位数据结构的集合
 
     Private Sub DataSet转换数据到水位集合()
-        Dim dbTable As New DataTable
-        dbTable = PubdSet本工程数据库的表集.Tables("z_g_shuiwei")
+        Dim dbTable As DataTable = PubdSet本工程数据库的表集.Tables("z_g_shuiwei")
 
 
         PubList本工程水位数据结构集合.Clear()

@@ -29,8 +29,7 @@ Partial Public Class cls数据库管理器
     ''' </summary>
     Private Sub 将所有动探写入华宁动探文件()
         For Each zkb As 钻孔编号高程数据结构 In PubList本工程钻孔表集合
-            Dim lstDtOneZk As New List(Of 动探数据结构)
-            lstDtOneZk = PubList本工程动探原始数据集合.FindAll(Function(s) s.zkbh = zkb.ZKBH)
+            Dim lstDtOneZk As List(Of 动探数据结构) = PubList本工程动探原始数据集合.FindAll(Function(s) s.zkbh = zkb.ZKBH)
             If lstDtOneZk.Count > 0 Then
                 ' Sort first so the trimmed trailing zeros are the deepest readings.
                 lstDtOneZk.Sort(AddressOf FuncSort动探集合按钻孔编号和动探深度排序函数)
@@ -44,9 +43,8 @@ Partial Public Class cls数据库管理器
     ''' </summary>
     ''' <param name="lstDt"></param>
     Private Sub 将一个孔动探写入华宁动探文件(lstDt As List(Of 动探数据结构))
-        Dim tmplstDt As New List(Of 动探数据结构)
         ' This is the caller's list itself, so the trimming below also shortens it.
-        tmplstDt = lstDt
+        Dim tmplstDt As List(Of 动探数据结构) = lstDt
         '清除数据最后的0
         For i As Integer = tmplstDt.Count - 1 To 0 Step -1
             ' Only trailing zero blow counts are trimmed, and the scan stops at the first non-zero
@@ -74,9 +72,8 @@ Partial Public Class cls数据库管理器
 
         '写入文件
         '动探文本内容
-        Dim lstDz As New List(Of String)
-        lstDz = (From ss As 动探数据结构 In tmplstDt
-                 Select $"{ss.dtgc},{ss.dtjs}").ToList
+        Dim lstDz As List(Of String) = (From ss As 动探数据结构 In tmplstDt
+                                        Select $"{ss.dtgc},{ss.dtjs}").ToList
 
         '最后一行
         lstDz.Add("END,END")

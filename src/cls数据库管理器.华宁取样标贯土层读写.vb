@@ -9,8 +9,7 @@ Imports JalraNor.数据处理和排序函数.数据处理函数
 Partial Public Class cls数据库管理器
     Private Sub sbreadHualin读华宁取样(filePathStr As String, 是否写入数据表集 As Boolean)
         Try
-            Dim pubstr各行字符 As New List(Of String)
-            pubstr各行字符 = File.ReadAllLines(filePathStr).ToList
+            Dim pubstr各行字符 As List(Of String) = File.ReadAllLines(filePathStr).ToList
             PubList本工程取样集合.Clear()
             Dim pubstr各字符 As New List(Of String)
             Dim strzkbh As String
@@ -105,8 +104,7 @@ Partial Public Class cls数据库管理器
     End Sub
     Private Sub sbreadHualin读华宁标贯(filePathStr As String, 是否写入数据表集 As Boolean)
         Try
-            Dim pubstr各行字符 As New List(Of String)
-            pubstr各行字符 = File.ReadAllLines(filePathStr).ToList
+            Dim pubstr各行字符 As List(Of String) = File.ReadAllLines(filePathStr).ToList
             PubList本工程标贯原始数据集合.Clear()
             Dim pubstr各字符 As New List(Of String)
             Dim strzkbh As String
@@ -191,8 +189,7 @@ Partial Public Class cls数据库管理器
     End Sub
     Private Sub sbreadHualin读华宁钻孔土层描述到集合()
         PubList华宁各钻孔土层描述.Clear()
-        Dim pubstrlist土层描述表文件名 As New List(Of String)
-        pubstrlist土层描述表文件名 = 获取华宁符合指定起始字符的文件名集合("ZN")
+        Dim pubstrlist土层描述表文件名 As List(Of String) = 获取华宁符合指定起始字符的文件名集合("ZN")
         Try
             If pubstrlist土层描述表文件名.Count > 0 Then
                 For Each strFile In pubstrlist土层描述表文件名
@@ -245,8 +242,7 @@ Partial Public Class cls数据库管理器
     ''' </summary>
     Private Function sbreadHuaLin将华宁土层代号转换成理正格式(tcbh As String, ByRef zcbh As Integer, ByRef ycbh As Integer, ByRef cycbh As Integer) As Boolean
         Dim num As Integer = -1
-        Dim str各字符 As New List(Of String)
-        str各字符 = Split(tcbh, "-").ToList
+        Dim str各字符 As List(Of String) = Split(tcbh, "-").ToList
         If str各字符.Count >= 1 And str各字符.Count < 3 Then
             For i = 0 To str各字符.Count - 1
                 If i = 0 Then
@@ -318,8 +314,7 @@ Partial Public Class cls数据库管理器
             For i = PubList本工程地层数据集合.Count - 1 To 0 Step -1
                 PubList本工程地层数据集合.TryTake(PubList本工程地层数据集合(i))
             Next
-            Dim pubList各行 As New List(Of String)
-            pubList各行 = File.ReadAllLines(filePathStr).ToList
+            Dim pubList各行 As List(Of String) = File.ReadAllLines(filePathStr).ToList
             If 是否写入数据表集 Then
                 If PubdSet本工程数据库的表集.Tables("z_g_tuceng").Rows.Count > 0 Then
                     MsgBox("数据库中已有土层数据")

@@ -53,8 +53,7 @@ Partial Public Class cls数据库管理器
     End Function
 
     Private Sub DataSet转换数据到地层数据集合并计算土层厚度层底标高等()
-        Dim b As New DataTable
-        b = PubdSet本工程数据库的表集.Tables("z_g_tuceng")
+        Dim b As DataTable = PubdSet本工程数据库的表集.Tables("z_g_tuceng")
         PubList本工程地层数据集合 = New ConcurrentBag(Of 地层数据结构)
         Dim e As New ConcurrentBag(Of DataRow)(b.AsEnumerable)
         ' Rows are read in parallel, so the bag's order is unspecified. The sort below is required

@@ -8,8 +8,7 @@ Imports System.Collections.Concurrent
 Partial Public Class cls数据库管理器
 
     Private Sub DataSet转换数据到岩石取样集合()
-        Dim dt = New DataTable
-        dt = PubdSet本工程数据库的表集.Tables("t_yanshi")
+        Dim dt As DataTable = PubdSet本工程数据库的表集.Tables("t_yanshi")
         显示进度窗口并设置进度最小最大和初始值("正在生成岩石取样集合...", dt.Rows.Count, 0, 0)
         PubList本工程岩石取样集合.Clear()
         For i = 0 To dt.Rows.Count - 1
@@ -198,8 +197,7 @@ Partial Public Class cls数据库管理器
 
     Private Sub DataSet转换数据到动探集合()
         Dim tmp局部函数 As New cls数据库管理器局部函数
-        Dim dt = New DataTable
-        dt = PubdSet本工程数据库的表集.Tables("z_y_dongtan")
+        Dim dt As DataTable = PubdSet本工程数据库的表集.Tables("z_y_dongtan")
         Dim queue As ConcurrentBag(Of DataRow) = New ConcurrentBag(Of DataRow)(dt.AsEnumerable)
         PubList本工程动探原始数据集合.Clear()
         tmp局部函数.动探数据集合 = New ConcurrentBag(Of 原位测试数据.动探数据结构)
@@ -209,8 +207,7 @@ Partial Public Class cls数据库管理器
     End Sub
     Private Sub DataSet转换数据到静探集合()
 
-        Dim dt = New DataTable
-        dt = PubdSet本工程数据库的表集.Tables("z_y_jingtan")
+        Dim dt As DataTable = PubdSet本工程数据库的表集.Tables("z_y_jingtan")
         ' Each row starts from a new instance, so a field whose read fails stays empty rather than
         ' keeping the previous row's value. The RQD and wave-velocity loaders below do the same.
         PubList本工程静探原始数据集合.Clear()
@@ -264,8 +261,7 @@ Partial Public Class cls数据库管理器
     End Sub
 
     Private Sub DataSet转换数据到采取率RQD集合()
-        Dim dt = New DataTable
-        dt = PubdSet本工程数据库的表集.Tables("z_g_yxrqd")
+        Dim dt As DataTable = PubdSet本工程数据库的表集.Tables("z_g_yxrqd")
         PubList本工程采取率RQD原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
             Dim tmp采取率RQD原始测试数据 As New 基本数据.stru取芯
@@ -295,8 +291,7 @@ Partial Public Class cls数据库管理器
     End Sub
 
     Private Sub DataSet转换数据到波速集合()
-        Dim dt = New DataTable
-        dt = PubdSet本工程数据库的表集.Tables("z_y_bosu")
+        Dim dt As DataTable = PubdSet本工程数据库的表集.Tables("z_y_bosu")
         PubList本工程体波波速原始数据集合.Clear()
         For i = 0 To dt.Rows.Count - 1
             Dim tmp体波波速原始测试数据 As New 原位测试数据.体波波速数据结构

@@ -149,12 +149,10 @@ Partial Public Class cls数据库管理器
                 .PubList本工程剖面号集合.Clear()
 
                 '读文件全部行
-                Dim 文件全部行 As New List(Of String)
-                文件全部行 = File.ReadAllLines(filePathStr).ToList
+                Dim 文件全部行 As List(Of String) = File.ReadAllLines(filePathStr).ToList
                 Dim lst本文件剖线集合 As New List(Of StruPx)
                 For i = 0 To 文件全部行.Count - 1
-                    Dim lst一行触探数据 As New List(Of String)
-                    lst一行触探数据 = Split(文件全部行(i), ",").ToList
+                    Dim lst一行触探数据 As List(Of String) = Split(文件全部行(i), ",").ToList
                     ' END is matched case-insensitively here, but the borehole reader matches only
                     ' upper-case "END".
                     If lst一行触探数据(0).ToUpper = "end".ToUpper Then
@@ -244,13 +242,11 @@ Partial Public Class cls数据库管理器
                 .PubList本工程钻孔表集合.Clear()
                 .PubList本工程水位数据结构集合.Clear()
                 '读文件全部行
-                Dim lines As New List(Of String)
-                lines = File.ReadAllLines(filePathStr).ToList
+                Dim lines As List(Of String) = File.ReadAllLines(filePathStr).ToList
                 Dim 已写入钻孔数 As Integer = 0
 
                 For i = 0 To lines.Count - 1
-                    Dim lstData As New List(Of String)
-                    lstData = Split(lines(i), ",").ToList
+                    Dim lstData As List(Of String) = Split(lines(i), ",").ToList
 
                     If lstData(0) = "END" Then
                         Exit For
@@ -376,8 +372,7 @@ Partial Public Class cls数据库管理器
         With Me
             Try
                 '读文件全部行
-                Dim lines As New List(Of String)
-                lines = File.ReadAllLines(filePathStr).ToList
+                Dim lines As List(Of String) = File.ReadAllLines(filePathStr).ToList
                 ' Depth starts at StartDSD and grows 0.1 per pair. With the default, the third
                 ' pair is at 0.3.
                 Dim dsdjt As Double = StartDSD
@@ -439,13 +434,11 @@ Partial Public Class cls数据库管理器
 
             Try
                 '读文件全部行
-                Dim lines As New List(Of String)
-                lines = File.ReadAllLines(filePathStr).ToList
+                Dim lines As List(Of String) = File.ReadAllLines(filePathStr).ToList
                 Dim 已写入动探行数 As Integer = 0
                 For i = 0 To lines.Count - 1
                     '声明读取的每行多个触探指标的集合
-                    Dim lstData As New List(Of String)
-                    lstData = Split(lines(i), ",").ToList
+                    Dim lstData As List(Of String) = Split(lines(i), ",").ToList
                     If lstData(0) = "END" Then
                         Exit For
                     End If

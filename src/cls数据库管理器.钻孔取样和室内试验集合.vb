@@ -13,8 +13,7 @@ Partial Public Class cls数据库管理器
     ''' </summary>
     Private Sub DataSet转换数据到钻孔集合()
 
-        Dim dt工程钻孔信息 As New DataTable
-        dt工程钻孔信息 = PubdSet本工程数据库的表集.Tables("z_zuankong")
+        Dim dt工程钻孔信息 As DataTable = PubdSet本工程数据库的表集.Tables("z_zuankong")
         ' Cleared first so that loading again replaces the records instead of appending
         ' duplicates.
         PubList本工程钻孔表集合.Clear()
@@ -99,8 +98,7 @@ Partial Public Class cls数据库管理器
     ''' </summary>
     Private Sub DataSet转换数据到固结试验集合()
 
-        Dim dt工程固结试验信息 As New DataTable
-        dt工程固结试验信息 = PubdSet本工程数据库的表集.Tables("z_c_gujie")
+        Dim dt工程固结试验信息 As DataTable = PubdSet本工程数据库的表集.Tables("z_c_gujie")
         显示进度窗口并设置进度最小最大和初始值("正在生成固结试验集合...", dt工程固结试验信息.Rows.Count, 0, 0)
 
         ' Cleared first so that loading again replaces the records instead of appending
@@ -173,8 +171,7 @@ Partial Public Class cls数据库管理器
     ''' For that reason the samples must be loaded before this method runs.
     ''' </summary>
     Private Sub DataSet转换数据到直接剪切试验集合()
-        Dim dt工程直剪试验信息 As New DataTable
-        dt工程直剪试验信息 = PubdSet本工程数据库的表集.Tables("z_c_zhijian")
+        Dim dt工程直剪试验信息 As DataTable = PubdSet本工程数据库的表集.Tables("z_c_zhijian")
         显示进度窗口并设置进度最小最大和初始值("正在生成直接剪切集合...", dt工程直剪试验信息.Rows.Count, 0, 0)
 
         PubList本工程直接剪切集合.Clear()
@@ -249,8 +246,7 @@ Partial Public Class cls数据库管理器
     ''' </summary>
     Private Sub DataSet转换数据到取样集合()
 
-        Dim dt工程取样信息 As New DataTable
-        dt工程取样信息 = PubdSet本工程数据库的表集.Tables("z_c_quyang")
+        Dim dt工程取样信息 As DataTable = PubdSet本工程数据库的表集.Tables("z_c_quyang")
 
         Dim ConcurrentBag本工程取样集合 = New ConcurrentBag(Of System.Data.DataRow)(dt工程取样信息.AsEnumerable)
         PubList本工程取样集合.Clear()

@@ -16,7 +16,6 @@ Partial Public Class cls数据库管理器
     Private Sub 计算勘察工作量类()
         Try
             ' A new instance each run keeps totals from adding up across runs.
-            PubCLS勘察工作量类实例 = Nothing
             PubCLS勘察工作量类实例 = New cls勘察工作量类
             显示进度窗口并设置进度最小最大和初始值("正在计算勘察工作量", 6, 0, 0)
             With PubCLS勘察工作量类实例
@@ -71,11 +70,11 @@ Partial Public Class cls数据库管理器
                         ' This runs after the dynamic and static lists are filled because it
                         ' subtracts their footage from the total layer thickness: 120 m of layers
                         ' less 6 m and 2 m leaves 112 m.
-                        Dim 钻孔总数 As Double = PubList本工程地层数据集合.Sum(Function(s As 地层数据结构) s.TCHD)
+                        Dim 地层总厚度 As Double = PubList本工程地层数据集合.Sum(Function(s As 地层数据结构) s.TCHD)
                         Dim 动探进尺 As Double = .动探工作量.Sum(Function(ss As 动探工作量数据结构) ss.进尺)
                         Dim 静探进尺 As Double = .静探工作量.Sum(Function(ss As 静探工作量数据结构) ss.进尺)
 
-                        钻探工作量项.钻探进尺 = Round(钻孔总数 - 动探进尺 - 静探进尺, 2)
+                        钻探工作量项.钻探进尺 = Round(地层总厚度 - 动探进尺 - 静探进尺, 2)
                         钻探工作量项.钻孔数 = 计算扣除动探静探进尺后的钻探孔数()
                     End If
 
@@ -91,7 +90,7 @@ Partial Public Class cls数据库管理器
                 ' The test count is every record; the hole count below counts distinct zkbh.
                 .标贯工作量.标贯次数 = PubList本工程标贯原始数据集合.Count
 
-                查询结果 = From i In PubList本工程标贯原始数据集合 Group By KeyBinding = New With {Key i.zkbh} Into gg = Group
+                查询结果 = From i In PubList本工程标贯原始数据集合 Group By key = New With {Key i.zkbh} Into gg = Group
                 .标贯工作量.标贯孔数 = 计算一个枚举序列的个数(查询结果)
 
                 进度窗口显示进度i(5)
@@ -111,7 +110,7 @@ Partial Public Class cls数据库管理器
                         ' A sample counts as rock when its tymc contains 岩.
                         If PubList本工程取样集合.FindAll(Function(s As 取样数据结构) s.tymc Like "*岩*").Count > 0 Then
                             岩样工作量.件数 = PubList本工程取样集合.FindAll(Function(s As 取样数据结构) s.tymc Like "*岩*").Count
-                            查询结果 = From i In PubList本工程取样集合 Where i.tymc Like "*岩*" Group By keyy = New With {Key i.zkbh} Into gg = Group
+                            查询结果 = From i In PubList本工程取样集合 Where i.tymc Like "*岩*" Group By key = New With {Key i.zkbh} Into gg = Group
                             岩样工作量.取样孔数 = 计算一个枚举序列的个数(查询结果)
                             岩样工作量.类型 = 取样类型.岩样
                         End If
@@ -123,7 +122,7 @@ Partial Public Class cls数据库管理器
                         If PubList本工程岩石取样集合.Count > 0 Then
                             With 岩样工作量
                                 .件数 = PubList本工程岩石取样集合.Count
-                                查询结果 = From i In PubList本工程岩石取样集合 Group By keyy = New With {Key i.zkbh} Into gg = Group
+                                查询结果 = From i In PubList本工程岩石取样集合 Group By key = New With {Key i.zkbh} Into gg = Group
                                 .取样孔数 = 计算一个枚举序列的个数(查询结果)
                                 .类型 = 取样类型.岩样
                             End With
@@ -136,7 +135,7 @@ Partial Public Class cls数据库管理器
                     If PubList本工程取样集合.FindAll(Function(s As 取样数据结构) s.tymc <> "" And Not s.tymc Like "*岩*").Count > 0 Then
                         Dim 土样工作量 As 取样工作量数据结构
                         土样工作量.件数 = PubList本工程取样集合.FindAll(Function(s As 取样数据结构) s.tymc <> "" And Not s.tymc Like "*岩*").Count
-                        查询结果 = From i In PubList本工程取样集合 Where i.tymc <> "" And Not i.tymc Like "*岩*" Group By keyy = New With {Key i.zkbh} Into gg = Group
+                        查询结果 = From i In PubList本工程取样集合 Where i.tymc <> "" And Not i.tymc Like "*岩*" Group By key = New With {Key i.zkbh} Into gg = Group
                         土样工作量.取样孔数 = 计算一个枚举序列的个数(查询结果)
                         土样工作量.类型 = 取样类型.原状土样
                         .取样工作量.Add(土样工作量)

@@ -6,7 +6,6 @@ Partial Public Class cls数据库管理器
 
     Private Function 计算本工程所有原位测试孔总数() As Integer     '计算所有原位测试的总孔数，用于百分比计算时的作为分母，必须将动探、标贯、静探及波速的孔数总加，再除以4计算出。
         Dim list本工程所有原位测试孔总数 As New List(Of String)
-        list本工程所有原位测试孔总数.Clear()
         ' Only dynamic-probing rows with dtjs above zero count; the other test types count a hole
         ' from any row.
         Dim a = From i In PubList本工程动探原始数据集合 Where i.dtjs > 0.0 Group By Key = i.zkbh Into b = Group

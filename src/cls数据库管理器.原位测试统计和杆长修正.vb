@@ -18,16 +18,14 @@ Partial Public Class cls数据库管理器
         Try
 
             ' If no matching setting exists, the grouping mode keeps the enum's zero value. If
-            ' that matches neither branch at 67 or 77, nothing is collected and no statistics are
-            ' produced.
+            ' that matches neither grouping branch below, nothing is collected and no statistics
+            ' are produced.
             If Pub配置文件管理器.岩土统计参数设置集合.Exists(Function(ss As 统计相关.岩土统计参数设置) ss.岩土参数名 = "标准贯入") Then
                 本次统计分组方式 = Pub配置文件管理器.岩土统计参数设置集合.Find(Function(ss As 统计相关.岩土统计参数设置) ss.岩土参数名 = "标准贯入").统计分组方式
             End If
             For Each 地层类型分组编号数据集合 As 基本数据.地层数据结构 In Publist本工程以地层编号进行分组的地层数据集合
                 Dim lst某类型地层的标贯击数集合 As New List(Of Double)  '同一个地层可能在多个钻孔都出现，所以这个lst要移到下面这个循环的前面
-                lst某类型地层的标贯击数集合.Clear()
                 Dim lst某类型地层的标贯修正击数集合 As New List(Of Double)  '同一个地层可能在多个钻孔都出现，所以这个lst要移到下面这个循环的前面
-                lst某类型地层的标贯修正击数集合.Clear()
 
                 ' The progress range restarts for every layer group and runs over the borehole
                 ' count.
@@ -35,15 +33,12 @@ Partial Public Class cls数据库管理器
                 Dim i As Integer = 1
                 For Each pubLst钻孔表数据结构 As 基本数据.钻孔编号高程数据结构 In PubList本工程钻孔表集合
                     frm进度条窗口.显示进度i("正在进行标贯统计，正在读取" & 地层类型分组编号数据集合.TCBH & "在" & pubLst钻孔表数据结构.zkbh & "中的标贯数据。", i)
-                    Dim lst对应某岩土名的地层 As New List(Of 基本数据.地层数据结构)
-                    lst对应某岩土名的地层.Clear()
                     ' The bag has no defined order, so a list copy is taken for filtering. This
                     ' copy is made once per layer group per borehole.
-                    lst对应某岩土名的地层 = PubList本工程地层数据集合.ToList.FindAll(Function(ss As 基本数据.地层数据结构)
-                                                                               Return ss.TCBH = 地层类型分组编号数据集合.TCBH AndAlso ss.ZKBH = pubLst钻孔表数据结构.zkbh
-                                                                           End Function)
+                    Dim lst对应某岩土名的地层 As List(Of 基本数据.地层数据结构) = PubList本工程地层数据集合.ToList.FindAll(Function(ss As 基本数据.地层数据结构)
+                                                                                                           Return ss.TCBH = 地层类型分组编号数据集合.TCBH AndAlso ss.ZKBH = pubLst钻孔表数据结构.zkbh
+                                                                                                       End Function)
                     Dim lst本岩土名对应于本钻孔的标贯数据 As New List(Of 原位测试数据.标贯数据结构)
-                    lst本岩土名对应于本钻孔的标贯数据.Clear()
                     For Each pub某岩土名在某钻孔的地层 In lst对应某岩土名的地层
                         lst本岩土名对应于本钻孔的标贯数据.AddRange(PubList本工程标贯原始数据集合.FindAll(Function(ss As 原位测试数据.标贯数据结构)
                                                                                                 ' A record counts for this layer when its 标贯顶深度 to
@@ -145,18 +140,18 @@ Partial Public Class cls数据库管理器
     Public Sub 对动力触探进行杆长修正()
         Try
             Dim dtb本工程动探 As DataTable = Me.PubdSet本工程数据库的表集.Tables("z_y_dongtan") '理正库中的动力触探表正式名字
-            For Each dr动梁触探数据 As DataRow In dtb本工程动探.Rows
+            For Each dr动力触探数据 As DataRow In dtb本工程动探.Rows
                 Try
                     ' Only dtlx 3 and 2 are corrected. Rows of any other type keep whatever dtxzjs
                     ' they already hold.
-                    If dr动梁触探数据("dtlx") = 3 Then '超重型
+                    If dr动力触探数据("dtlx") = 3 Then '超重型
                         ' Unlike the standard penetration correction, the absolute value is taken
                         ' of the whole product. The lookup also uses the raw count, not just rod
                         ' length.
-                        dr动梁触探数据("dtxzjs") = Math.Abs(Pub配置文件管理器.获得动探修正击数(原位测试数据.动探类型.超重型动力触探, CDbl(dr动梁触探数据("dtgc")), CDbl(dr动梁触探数据("dtjs"))) * dr动梁触探数据("dtjs"))
+                        dr动力触探数据("dtxzjs") = Math.Abs(Pub配置文件管理器.获得动探修正击数(原位测试数据.动探类型.超重型动力触探, CDbl(dr动力触探数据("dtgc")), CDbl(dr动力触探数据("dtjs"))) * dr动力触探数据("dtjs"))
                     End If
-                    If dr动梁触探数据("dtlx") = 2 Then '重型
-                        dr动梁触探数据("dtxzjs") = Math.Abs(Pub配置文件管理器.获得动探修正击数(原位测试数据.动探类型.重型动力触探, CDbl(dr动梁触探数据("dtgc")), CDbl(dr动梁触探数据("dtjs"))) * dr动梁触探数据("dtjs"))
+                    If dr动力触探数据("dtlx") = 2 Then '重型
+                        dr动力触探数据("dtxzjs") = Math.Abs(Pub配置文件管理器.获得动探修正击数(原位测试数据.动探类型.重型动力触探, CDbl(dr动力触探数据("dtgc")), CDbl(dr动力触探数据("dtjs"))) * dr动力触探数据("dtjs"))
                     End If
                 Catch ex As Exception
                     MsgBox("sb对数据表中的动力触探进行杆长修正出错" & Err.Description)
@@ -207,18 +202,13 @@ Partial Public Class cls数据库管理器
             End Select
             For Each 地层类型分组编号数据集合 As 基本数据.地层数据结构 In Publist本工程以地层编号进行分组的地层数据集合
                 Dim lst某类型地层的动探修正击数集合 As New List(Of Double)
-                lst某类型地层的动探修正击数集合.Clear()
                 Dim lst某类型地层的动探原始击数集合 As New List(Of Double)
-                lst某类型地层的动探原始击数集合.Clear()
                 Dim i As Integer = 1
                 For Each pubLst钻孔表数据结构 As 基本数据.钻孔编号高程数据结构 In PubList本工程钻孔表集合
-                    Dim lst对应某岩土名的地层 As New List(Of 基本数据.地层数据结构)
-                    lst对应某岩土名的地层.Clear()
-                    lst对应某岩土名的地层 = PubList本工程地层数据集合.ToList.FindAll(Function(ss As 基本数据.地层数据结构)
-                                                                               Return ss.TCBH = 地层类型分组编号数据集合.TCBH AndAlso ss.ZKBH = pubLst钻孔表数据结构.zkbh
-                                                                           End Function)
+                    Dim lst对应某岩土名的地层 As List(Of 基本数据.地层数据结构) = PubList本工程地层数据集合.ToList.FindAll(Function(ss As 基本数据.地层数据结构)
+                                                                                                           Return ss.TCBH = 地层类型分组编号数据集合.TCBH AndAlso ss.ZKBH = pubLst钻孔表数据结构.zkbh
+                                                                                                       End Function)
                     Dim lst本岩土名对应于本钻孔的动探数据 As New List(Of 原位测试数据.动探数据结构)
-                    lst本岩土名对应于本钻孔的动探数据.Clear()
                     For Each pub某岩土名在某钻孔的地层 In lst对应某岩土名的地层
                         lst本岩土名对应于本钻孔的动探数据.AddRange(PubList本工程动探原始数据集合.FindAll(Function(ss As 原位测试数据.动探数据结构)
                                                                                                 ' The record covers dsd minus the per-reading depth

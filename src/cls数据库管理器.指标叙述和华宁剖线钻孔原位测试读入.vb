@@ -183,7 +183,6 @@ Partial Public Class cls数据库管理器
 
                     strpxkh = ""
                     Dim lst本剖面钻孔 As New List(Of 基本数据.钻孔编号高程数据结构)
-                    lst本剖面钻孔.Clear()
 
                     For i3 = 0 To lst本文件剖线集合(i1).zks - 1
                         ' Borehole lines start right after the END line and are consumed in

@@ -58,14 +58,14 @@ Partial Public Class cls数据库管理器
                         Else
                             strMi = $"{ .统计参数.最小值}-{ .统计参数.最大值}"
                         End If
-                        Dim strTempBuDll As String = String.Format("本层共进行重型动力触探{0}次，实测击数N为{1}击，实测平均值为{2}击，标准值{3}击。", .统计参数.统计频数, strMi, .统计参数.平均值, .统计参数.标准值)
+                        Dim strTemp As String = String.Format("本层共进行重型动力触探{0}次，实测击数N为{1}击，实测平均值为{2}击，标准值{3}击。", .统计参数.统计频数, strMi, .统计参数.平均值, .统计参数.标准值)
 
                         ' Each dynamic penetration block starts on a new line, unless the layer
                         ' text is still empty.
                         If 地层数组(层序号).地层原位测试指标特征叙述 = "" Then
-                            地层数组(层序号).地层原位测试指标特征叙述 = strTempBuDll
+                            地层数组(层序号).地层原位测试指标特征叙述 = strTemp
                         Else
-                            地层数组(层序号).地层原位测试指标特征叙述 &= vbCrLf & strTempBuDll
+                            地层数组(层序号).地层原位测试指标特征叙述 &= vbCrLf & strTemp
                         End If
 
                     End With
@@ -100,12 +100,12 @@ Partial Public Class cls数据库管理器
                         Else
                             strMi = $"{ .统计参数.最小值}-{ .统计参数.最大值}"
                         End If
-                        Dim strTempBuDll As String = String.Format("本层共进行超重型动力触探{0}次，实测击数N为{1}击，实测平均值为{2}击，标准值{3}击。", .统计参数.统计频数, strMi, .统计参数.平均值, .统计参数.标准值)
+                        Dim strTemp As String = String.Format("本层共进行超重型动力触探{0}次，实测击数N为{1}击，实测平均值为{2}击，标准值{3}击。", .统计参数.统计频数, strMi, .统计参数.平均值, .统计参数.标准值)
 
                         If 地层数组(层序号).地层原位测试指标特征叙述 = "" Then
-                            地层数组(层序号).地层原位测试指标特征叙述 = strTempBuDll
+                            地层数组(层序号).地层原位测试指标特征叙述 = strTemp
                         Else
-                            地层数组(层序号).地层原位测试指标特征叙述 &= vbCrLf & strTempBuDll
+                            地层数组(层序号).地层原位测试指标特征叙述 &= vbCrLf & strTemp
                         End If
 
                     End With
@@ -152,20 +152,20 @@ Partial Public Class cls数据库管理器
                 Dim 文件全部行 As List(Of String) = File.ReadAllLines(filePathStr).ToList
                 Dim lst本文件剖线集合 As New List(Of StruPx)
                 For i = 0 To 文件全部行.Count - 1
-                    Dim lst一行触探数据 As List(Of String) = Split(文件全部行(i), ",").ToList
+                    Dim lst一行剖线数据 As List(Of String) = Split(文件全部行(i), ",").ToList
                     ' END is matched case-insensitively here, but the borehole reader matches only
                     ' upper-case "END".
-                    If lst一行触探数据(0).ToUpper = "end".ToUpper Then
+                    If lst一行剖线数据(0).ToUpper = "END" Then
                         已读取行数 = i + 1
                         Exit For
                     Else
                         Try
                             Dim px1 As StruPx
                             '如果是剖线第一行则赋值
-                            px1.pxbh = lst一行触探数据(0)
+                            px1.pxbh = lst一行剖线数据(0)
                             ' A non-integer count stops the whole import before any section is
                             ' built.
-                            px1.zks = CType(lst一行触探数据(1), Integer)
+                            px1.zks = CType(lst一行剖线数据(1), Integer)
                             lst本文件剖线集合.Add(px1)
                         Catch ex As Exception
                             MsgBox("读取第" & i + 1 & "行剖线数据出错" & Err.Description)
@@ -188,9 +188,9 @@ Partial Public Class cls数据库管理器
                         ' Borehole lines start right after the END line and are consumed in
                         ' section order, each section taking zks lines. Lookup is into
                         ' PubList本工程钻孔表集合, so the borehole file must be loaded first.
-                        Dim jj As 基本数据.钻孔编号高程数据结构 = .PubList本工程钻孔表集合.Find(Function(p) p.zkbh = Split(文件全部行(已读取行数 + 已读钻孔行数 + i3), ",")(0))
+                        Dim tmp钻孔 As 基本数据.钻孔编号高程数据结构 = .PubList本工程钻孔表集合.Find(Function(p) p.zkbh = Split(文件全部行(已读取行数 + 已读钻孔行数 + i3), ",")(0))
                         strpxkh &= Split(文件全部行(已读取行数 + 已读钻孔行数 + i3), ",")(0) & ","
-                        lst本剖面钻孔.Add(jj)
+                        lst本剖面钻孔.Add(tmp钻孔)
                     Next
 
                     已读钻孔行数 += lst本文件剖线集合(i1).zks
@@ -444,7 +444,6 @@ Partial Public Class cls数据库管理器
 
                     Dim zkbh As String
                     Dim dtgc As Double
-                    Dim dtzds As Double
                     Dim dsd As Double
                     If 动探类型 = JalraNor.原位测试数据.动探类型.重型动力触探 Then
                         ' The borehole number comes from the file name: take the last path
@@ -459,16 +458,14 @@ Partial Public Class cls数据库管理器
                         Exit Sub
                     End If
 
-                    Dim dtjslari As Double
-                    Dim dtlx As JalraNor.原位测试数据.动探类型
+                    Dim dtjs As Double
                     Try
                         If Trim(lstData(0)) >= 0 Then
                             ' Depth comes from the row index, not the file: row 0 is 0.1 and row 9
                             ' is 1.0.
                             dsd = (i + 1) * 0.1
                             dtgc = Trim(lstData(0))
-                            dtjslari = Trim(lstData(1))
-                            dtlx = 动探类型
+                            dtjs = Trim(lstData(1))
                         Else
                             ' A negative first field is no reading: the line is skipped, and the
                             ' depths of the lines after it still follow their row index.
@@ -484,7 +481,7 @@ Partial Public Class cls数据库管理器
                         .zkbh = zkbh
                         .dsd = dsd
                         .dtgc = dtgc
-                        .dtjs = dtjslari
+                        .dtjs = dtjs
                         .动探类型 = 动探类型
                     End With
                     .PubList本工程动探原始数据集合.Add(本行动探数据)
@@ -499,7 +496,7 @@ Partial Public Class cls数据库管理器
                         drDT("zkbh") = zkbh
                         drDT("dtdsd") = dsd
                         drDT("dtgc") = dtgc
-                        drDT("dtjs") = dtjslari
+                        drDT("dtjs") = dtjs
                         drDT("dtlx") = 动探类型
 
                         Me.PubdSet本工程数据库的表集.Tables("z_y_dongtan").Rows.Add(drDT)

@@ -11,7 +11,7 @@ Partial Public Class cls数据库管理器
         Try
             Dim pubstr各行字符 As List(Of String) = File.ReadAllLines(filePathStr).ToList
             PubList本工程取样集合.Clear()
-            Dim pubstr各字符 As New List(Of String)
+            Dim pubstr各字符 As List(Of String)
             Dim strzkbh As String
             Dim dblqysd As Double
             Dim enumQYLX As 取样类型
@@ -26,7 +26,6 @@ Partial Public Class cls数据库管理器
                 End If
             End If
             For i = 0 To pubstr各行字符.Count - 1
-                pubstr各字符 = New List(Of String)
                 pubstr各字符 = Split(pubstr各行字符(i), ",").ToList
                 ' END marks the end of the data, and any lines after it are ignored.
                 If pubstr各字符(0) = "END" Then
@@ -106,7 +105,7 @@ Partial Public Class cls数据库管理器
         Try
             Dim pubstr各行字符 As List(Of String) = File.ReadAllLines(filePathStr).ToList
             PubList本工程标贯原始数据集合.Clear()
-            Dim pubstr各字符 As New List(Of String)
+            Dim pubstr各字符 As List(Of String)
             Dim strzkbh As String
             Dim dblbgdsd As Double
             Dim dblbgjs As Double
@@ -119,7 +118,6 @@ Partial Public Class cls数据库管理器
                 End If
             End If
             For i = 0 To pubstr各行字符.Count - 1
-                pubstr各字符 = New List(Of String)
                 pubstr各字符 = Split(pubstr各行字符(i), ",").ToList
                 ' Every line must have exactly four fields, and this check runs before the END
                 ' test. The END line therefore also needs four fields, which the writer provides
@@ -198,7 +196,7 @@ Partial Public Class cls数据库管理器
                     ' The borehole ID is the file name without its two-letter "ZN" prefix, up to
                     ' the first dot. For example, ZNZK1.txt gives ZK1.
                     Dim strfile文件名 As String = pubstrSplit文件名(0).Substring(2, pubstrSplit文件名(0).Length - 2)
-                    Dim pubstr各行字符 As New List(Of String)
+                    Dim pubstr各行字符 As List(Of String)
                     Dim str各字符 As String
                     ' Description files are read as GBK. Any other encoding would garble the
                     ' Chinese text.
@@ -328,7 +326,7 @@ Partial Public Class cls数据库管理器
                 Dim zcbh As Integer = -1
                 Dim ycbh As Integer = -1
                 Dim cycbh As Integer = -1
-                Dim pubstr各字符 As New List(Of String)
+                Dim pubstr各字符 As List(Of String)
                 Try
                     Dim struTuCeng As 地层数据结构
                     pubstr各字符 = Split(pubList各行(i), ",").ToList
@@ -391,8 +389,7 @@ Partial Public Class cls数据库管理器
                         drRow("tczcbh") = zcbh
                         drRow("tcycbh") = ycbh
                         drRow("tccycbh") = cycbh
-                        Dim DBLtccdsd As Double = struTuCeng.层底深度
-                        drRow("tccdsd") = DBLtccdsd
+                        drRow("tccdsd") = struTuCeng.层底深度
                         PubdSet本工程数据库的表集.Tables("z_g_tuceng").Rows.Add(drRow)
 
                     End If
@@ -493,7 +490,7 @@ Partial Public Class cls数据库管理器
                 ' END is appended only after the last item, so an empty list produces an empty
                 ' file with no END line.
                 If i = .Count - 1 Then
-                    str各行 = $"END,END,END,END"
+                    str各行 = "END,END,END,END"
                     pubstr各行.Add(str各行)
                 End If
             Next
@@ -522,7 +519,7 @@ Partial Public Class cls数据库管理器
                 End If
                 pubstr各行.Add(str各行)
                 If i = .Count - 1 Then
-                    str各行 = $"END,END,END,END"
+                    str各行 = "END,END,END,END"
                     pubstr各行.Add(str各行)
                 End If
             Next

@@ -363,13 +363,10 @@ Partial Public Class cls数据库管理器
                             tmp取样数据.tymc = tmp地层数据.tcmc
                         Else
 
-                            Dim lbl状态提示 As String
-                            Dim 状态提示 As 状态枚举
                             SyncLock Me
                                 lbl取样深度警告信息 = String.Format("{0} {1}报告单{2}的取样数据无法确定土层名称，原因是取样深度超出了钻孔的深度范围或者取样跨越了两个土层。", lbl取样深度警告信息, vbCrLf, tmp取样数据.取样编号)
                             End SyncLock
-                            状态提示 = 状态枚举.警告数据范围超出
-                            调试输出(debug状态提示(状态提示) & "报告单" & tmp取样数据.取样编号 & lbl状态提示)
+                            调试输出(debug状态提示(状态枚举.警告数据范围超出) & "报告单" & tmp取样数据.取样编号)
 
                         End If
                     Catch ex As Exception

@@ -44,9 +44,6 @@ Partial Public Class cls数据库管理器
                        minTCHD = gg.ToList.Min(Function(s) s.TCHD),
                        maxTCHD = gg.ToList.Max(Function(s) s.TCHD)
 
-            Dim sss As New Stopwatch
-            sss.Restart()
-
             ' The query is lazy, so the grouping runs here. Its fields are read late-bound through
             ' Object, which matches them without regard to case.
             For Each var As Object In varqueryresults
